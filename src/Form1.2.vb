@@ -7,9 +7,7 @@ Imports System.Threading.Thread
 Imports System.Threading.ManualResetEvent
 Imports System.Threading.ThreadPriority
 Imports System.Threading.ThreadState
-Imports System.Threading.ParameterizedThreadStart
 Imports System.Threading.Timeout
-Imports System.Threading.ThreadStart
 Imports System.Threading.WaitHandle
 
 
@@ -17,8 +15,6 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Dim thrd2 As Thread
-
-    Public thrdAbort As Boolean
 
     Public alarmKanal1 As String
     Public alarmKanal2 As String

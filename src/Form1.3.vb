@@ -2,6 +2,7 @@ Partial Public Class Form1
     Inherits Form
 
     Public interruptSperre As Boolean
+    Public warnung As Boolean
 
     ''' <summary>
     ''' This copies the latest channel strings into the boxes of the current device model, colours

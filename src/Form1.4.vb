@@ -10,7 +10,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' messwertKanal2 holds the channel 2 reading as text, in nF, and is parsed by XcBerechnen.
     ''' </summary>
-    Public Property Verbunden As Boolean : Public aktiverKanal As Byte : Public messwertKanal2 As String
+    Private Verbunden1 As Boolean : Public aktiverKanal As Byte : Public messwertKanal2 As String
 
 #Region "--- Formprozeduren ---"
     ''' <summary>

@@ -292,7 +292,7 @@ Partial Public Class Form1
     ''' PerformClick raises Click only when the button is enabled and visible, so disconnecting
     ''' happens only while connected. Any exception is swallowed so the form still closes.
     ''' </summary>
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             StartUp.Close()
             btn_Trennen.PerformClick()
@@ -302,7 +302,7 @@ Partial Public Class Form1
         End Try
 
     End Sub
-    Private Sub Form1_Load(sender As Object, e As EventArgs)
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
         Select Case AppSprache
             Case 0
                 GroupBox1.Text = "Verbindung"
