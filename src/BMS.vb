@@ -106,7 +106,8 @@ Module BMS
         ' three times and drops the answers. If input keeps arriving, this never returns.
         Do While BestanderGeprueft = False
             System.Threading.Thread.Sleep(100)
-            VersionsString = MyComPort.ReadExisting
+            ' ReadExisting is asked only when something waits: under Mono it waits for the timeout and throws.
+            VersionsString = If(MyComPort.BytesToRead > 0, MyComPort.ReadExisting, "")
 
             If VersionsString.Length > 0 Then
                 Dim LoopZählerVerbindung As Integer = 0
