@@ -97,8 +97,8 @@ Partial Public Class Form1
                     messwertKanal11 = ReturnDataFilter(Senden("VAL?", 11, False))
                     If Me.monitoring = False Then Exit While
 
-                    ' A single empty reply marks the whole round as unanswered, and no display
-                    ' update is started for that round.
+                    ' A single empty reply marks the whole round as unanswered, and the display
+                    ' update of that round shows the unanswered state.
                     If alarmKanal1 = "" Or
                        alarmKanal2 = "" Or
                        messwertKanal1 = "" Or
@@ -114,6 +114,8 @@ Partial Public Class Form1
                        alarmKanal11 = "" Or
                        messwertKanal11 = "" Then
 
+                        verbindungUnterbrochen = True
+                        UpdateGUI()
                         ' Invoke runs the colour change on the UI thread and waits for it, so the
                         ' UI thread must stay free to process messages while monitoring runs.
                         Me.Invoke(Sub()
@@ -203,6 +205,8 @@ Partial Public Class Form1
                         messwertKanal11 = "" Or
                         messwertKanal12 = "" Then
 
+                        verbindungUnterbrochen = True
+                        UpdateGUI()
                         Me.Invoke(Sub()
                                       Me.ToolStripStatusLabel1.BackColor = Color.OrangeRed
                                   End Sub)

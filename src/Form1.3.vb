@@ -228,10 +228,9 @@ Partial Public Class Form1
                     Else
                         '--- Messwert für Kanal 8 abarbeiten ---
                         If AppSprache = 0 Then
-                            ' A fault is flagged only when exactly one of the two codes is not
-                            ' "0". If both are not "0", the Else branch runs and the field shows
-                            ' the no-error text in green.
-                            If alarmKanal7 <> "0" And alarmKanal5 = "0" Then
+                            ' A device fault is shown first, also when the E/KE code is set too;
+                            ' only with both codes "0" does the field show the no-error text.
+                            If alarmKanal7 <> "0" Then
 
                                 alarmKanal7 = alarmKanal7
 
@@ -271,7 +270,7 @@ Partial Public Class Form1
                                 End If
                             End If
                         ElseIf AppSprache = 1 Then
-                            If alarmKanal7 <> "0" And alarmKanal5 = "0" Then
+                            If alarmKanal7 <> "0" Then
 
                                 alarmKanal7 = alarmKanal7
 

@@ -24,6 +24,7 @@ Public Module Oberflaeche
 
     Private Sub Starten()
         If Bote IsNot Nothing Then Return
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = Globalization.CultureInfo.InvariantCulture
         Dim Bereit As New ManualResetEvent(False)
         Dim Faden As New Thread(Sub()
                                     Bote = New Control()
@@ -67,10 +68,27 @@ Public Module Oberflaeche
            End Sub)
     End Sub
 
-    Public Sub Schliessen(ByVal f As Form1)
-        Ui(Sub() f.Close())
+    ''' <summary>Sets the monitoring fields on the UI thread and runs the window's display update, as the monitoring loop does.</summary>
+    Public Sub Anzeigen(ByVal f As Form1, ByVal Felder As Action)
+        Ui(Sub()
+               Felder()
+               GetType(Form1).GetMethod("UpdateGUI", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+           End Sub)
     End Sub
 End Module
+
+''' <summary>Closes the main window after each test, also after a failed one, so that its monitoring thread ends.</summary>
+Public MustInherit Class Fenstertest
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Ui(Function() iso1685_Set_v2.My.MyProject.Forms.Form1.Verbunden) Then
+            Ui(Sub() iso1685_Set_v2.My.MyProject.Forms.Form1.btn_Trennen.PerformClick())
+            Thread.Sleep(1000)
+        End If
+        Ui(Sub() iso1685_Set_v2.My.MyProject.Forms.Form1.Close())
+    End Sub
+End Class
 
 ''' <summary>Starts the device stand-in (stubs/Geraet) on a fresh socat pseudo-terminal pair.</summary>
 Public Class Geraet

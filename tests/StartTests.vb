@@ -2,6 +2,7 @@ Imports iso1685_Set_v2
 
 ''' <summary>Jobs 1, 2 and 15: start screen, main window, closing.</summary>
 Public Class StartTests
+    Inherits Fenstertest
 
     <Fact>
     Public Sub Startbildschirm_EnglischAkzeptiert_OeffnetHauptfensterAufEnglisch()
@@ -27,7 +28,6 @@ Public Class StartTests
         Assert.Equal(Form1.Sprache.Englisch, CType(f.AppSprache, Form1.Sprache))
         Assert.Equal("Connect", Ui(Function() f.btn_Verbinden.Text))
         Assert.Equal("Bus communication", Ui(Function() f.GroupBox6.Text))
-        Schliessen(f)
     End Sub
 
     <Fact>
@@ -39,6 +39,5 @@ Public Class StartTests
         Assert.False(Ui(Function() f.GroupBox2.Enabled Or f.GroupBox3.Enabled Or f.GroupBox4.Enabled Or f.GroupBox5.Enabled Or f.GroupBox6.Enabled Or f.GroupBox7.Enabled))
         Assert.Equal(IO.Ports.SerialPort.GetPortNames(), Ui(Function() f.cb_COMPort.Items.Cast(Of String)().ToArray()))
         Assert.Equal(vbNewLine & "Bitte Kanal auswählen", Ui(Function() f.lbl_Schrittgroesse.Text))
-        Schliessen(f)
     End Sub
 End Class

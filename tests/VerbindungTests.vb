@@ -2,6 +2,7 @@ Imports iso1685_Set_v2
 
 ''' <summary>Jobs 3 and 13, and the frame and reply rules of BMS that they rest on.</summary>
 Public Class VerbindungTests
+    Inherits Fenstertest
 
     <Fact>
     Public Sub Verbinden_ZeigtGeraetImTitelUndStartetUeberwachung()
@@ -13,7 +14,6 @@ Public Class VerbindungTests
             Assert.False(Ui(Function() f.btn_Kanal5.Enabled))
             Assert.True(Ui(Function() f.GroupBox5.Enabled And f.btn_Trennen.Enabled And Not f.btn_Verbinden.Enabled))
             Assert.True(Warten(Function() f.tb_Messwert_Kanal1.Text = "500 kΩ"))
-            Schliessen(f)
         End Using
     End Sub
 
@@ -34,7 +34,6 @@ Public Class VerbindungTests
             Ui(Sub() f.btn_Verbinden.PerformClick())
             Assert.Equal("iso1685-Set V2.3 - verbunden mit isoHV1685D- 4 1.00", Ui(Function() f.Text))
             Assert.True(Warten(Function() f.tb_Messwert_Kanal1.Text = "100 kΩ"))
-            Schliessen(f)
         End Using
     End Sub
 
@@ -44,7 +43,7 @@ Public Class VerbindungTests
             Dim f As Form1 = NeuesHauptfenster(0)
             Verbinden(f, g)
             Assert.True(f.Verbunden)
-            Schliessen(f)
+            Ui(Sub() f.Close())
             Assert.False(f.Verbunden)
             Assert.False(f.monitoring)
             Assert.True(Ui(Function() f.IsDisposed))

@@ -128,7 +128,7 @@ Module Geraet
             Case "ALM?" : Return Alarm(CInt(Zahl))
             Case "VAL?" : Return Messwert(CInt(Zahl))
             Case "BTR?"
-                If Alarm(1) <> "no 0" Then Return "Ze " & Werte("Ze")
+                If Wert("Ze") < Schwelle(1) Then Return "Ze " & Werte("Ze")
                 If Alarm(8) <> "no 0" Then Return "Une " & Werte("U1")
                 Return "no 0"
             Case "TRSH?"
@@ -168,7 +168,7 @@ Module Geraet
     Function Alarm(ByVal Kanal As Integer) As String
         If FR5() Then
             Select Case Kanal
-                Case 1 : Return Meldung(If(Wert("Ze") < Schwelle(1), 1, 0))
+                Case 1 : Return Meldung(If(Wert("Ze") < Schwelle(1) Or Alarm(8) <> "no 0", 1, 0))
                 Case 7 : Return Meldung(Wert("Fehler"))
                 Case 8 : Return Meldung(If(Schwelle(8) > 0 And Wert("U1") >= Schwelle(8), 1, 0))
             End Select
@@ -191,11 +191,11 @@ Module Geraet
                 If Re < 10000 Then Return "Re/O " & Re
                 If Re >= 50000000 Then Return "Re 50000"
                 Return "Re/kO " & Math.Round(Re / 1000)
-            Case 2 : Return "Ce/nF " & Schwellen(2)(1)
+            Case 2 : Return "Ce/nF " & Werte("Ce")
             Case 3 : Return "Re/kO " & Math.Round(Re / 1000)
             Case 4 : Return "Ce/nF " & Werte("Ce")
             Case 5, 6, 7
-                If FR5() Then Return "Ce/nF " & Werte("Ce")
+                If FR5() Then Return "Ce/nF " & Schwellen(2)(1)
                 Return "U/dV " & Math.Round(Wert("U" & (Kanal - 4)) * 10)
             Case 8 : Return "U/V " & Werte("U1")
             Case 10, 11 : Return "T/C " & Werte("T" & (Kanal - 9))
