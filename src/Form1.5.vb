@@ -15,8 +15,8 @@ Partial Public Class Form1
         Select Case GeraeteVollname
             Case "isoPV 1685- 4", "isoPV 1685RTU- 4", "isoHV 1685D- 4", "iso 1685DP- 4", "isoHY 1685- 4"
                 If AppSprache = 0 Then
-                    ' A label of exactly 16 characters holds only the "Aktueller Wert: " prefix,
-                    ' so no channel value has been loaded yet.
+                    ' A label of exactly 16 characters holds only the "Aktueller Wert: " prefix
+                    ' (15: "Current value: "), so no channel value has been loaded yet.
                     If lbl_Aktueller_Wert.Text.Length = 16 Then
                         MsgBox("Es wurde kein Kanal zum parametrieren ausgewählt!", MsgBoxStyle.OkOnly, "Fehler")
                     ElseIf tb_neuerWert.Text <= "" And tb_neuerWert.Enabled = True Then
@@ -110,7 +110,7 @@ Partial Public Class Form1
                         Thread_starten()
                     End If
                 ElseIf AppSprache = 1 Then
-                    If lbl_Aktueller_Wert.Text.Length = 16 Then
+                    If lbl_Aktueller_Wert.Text.Length = 15 Then
                         MsgBox("Please choose a channel for parameterization!", MsgBoxStyle.OkOnly, "Error")
                     ElseIf tb_neuerWert.Text <= "" And tb_neuerWert.Enabled = True Then
                         MsgBox("Please enter a new value!", MsgBoxStyle.OkOnly, "Error")
@@ -201,7 +201,7 @@ Partial Public Class Form1
                     Case Else
                         col = ""
                 End Select
-                If lbl_Aktueller_Wert.Text.Length = 16 Then
+                If lbl_Aktueller_Wert.Text.Length <= 16 Then
                     MsgBox("Es wurde kein Kanal zum parametrieren ausgewählt!", MsgBoxStyle.OkOnly, "Fehler")
                 ElseIf tb_neuerWert.Text > "" Then
                     Dim U As Int32

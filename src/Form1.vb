@@ -58,7 +58,11 @@ Partial Public Class Form1
                         ' keeps the previous button states.
                         Case "isoPV 1685- 4", "isoHY 1685- 4"
                             cbPV_R_param.Visible = True
-                            cbPV_R_param.SelectedIndex = 0
+                            Try
+                                cbPV_R_param.SelectedIndex = 0
+                            Catch ex As Exception
+
+                            End Try
                             If AppSprache = 0 Then
                                 btn_Uhrzeit.Text = "Datum/Uhrzeit aus Gerät lesen"
                             ElseIf AppSprache = 1 Then
@@ -69,8 +73,8 @@ Partial Public Class Form1
                             Exit Select
                         Case "isoPV 1685RTU- 4", "isoHV 1685D- 4", "iso 1685DP- 4"
                             cbPV_R_param.Visible = True
-                            ' SelectedIndex = 0 throws when the combo box has no items. Here the
-                            ' exception is swallowed; in the case above it is not.
+                            ' SelectedIndex = 0 throws when the combo box has no items (after the
+                            ' profile channel); the exception is swallowed here as in the case above.
                             Try
                                 cbPV_R_param.SelectedIndex = 0
                             Catch ex As Exception
@@ -159,9 +163,7 @@ Partial Public Class Form1
             Label14.Text = "Temperatur L+"
             Label15.Text = "Temperatur L-"
         End If
-        ' For English, only three of the five -4 devices are relabelled. isoHV 1685D- 4 and iso
-        ' 1685DP- 4 keep the texts set at load.
-        If (Geraet = "isoPV 1685- 4" Or Geraet = "isoPV 1685RTU- 4" Or Geraet = "isoHY 1685- 4") And AppSprache = 1 Then
+        If (Geraet = "isoPV 1685- 4" Or Geraet = "isoPV 1685RTU- 4" Or Geraet = "isoHV 1685D- 4" Or Geraet = "iso 1685DP- 4" Or Geraet = "isoHY 1685- 4") And AppSprache = 1 Then
             GroupBox2.Text = "Parameters"
             btn_Kanal1.Text = "Ran 1 [CH1]"
             btn_Kanal1.Enabled = True
@@ -323,7 +325,7 @@ Partial Public Class Form1
                 Label7.Text = "Einstellbereich"
                 Label9.Text = "Standard"
                 Label11.Text = "Schrittgröße"
-                lbl_Aktueller_Wert.Text = "Akuteller Wert:"
+                lbl_Aktueller_Wert.Text = "Aktueller Wert: "
                 Label16.Text = "Neuer Wert:"
                 Button15.Text = "Aktuellen Wert überschreiben"
                 ToolTip3.SetToolTip(btn_Werkseinstellung, "Werkseinstellung")
@@ -349,7 +351,7 @@ Partial Public Class Form1
                 Label7.Text = "Range"
                 Label9.Text = "Standard"
                 Label11.Text = "Stepsize"
-                lbl_Aktueller_Wert.Text = "Current value:"
+                lbl_Aktueller_Wert.Text = "Current value: "
                 Label16.Text = "New value:"
                 Button15.Text = "Set current value"
                 ToolTip3.SetToolTip(btn_Werkseinstellung, "Factory settings")
@@ -495,7 +497,7 @@ Partial Public Class Form1
                     ElseIf AppSprache = 1 Then
                         lbl_Aktueller_Wert.Text = "Current value: " & BMS.ReturnEinheitFilter(BMS.Senden("REL?", Kanalnummer - 3, True)).ToString.ToUpper
                     End If
-                ElseIf (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4" Or GeraeteVollname = "isoHV 1685D- 4" Or GeraeteVollname = "isoHY 1685- 4") And Kanalnummer = 3 Then
+                ElseIf (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4" Or GeraeteVollname = "isoHV 1685D- 4" Or GeraeteVollname = "iso 1685DP- 4" Or GeraeteVollname = "isoHY 1685- 4") And Kanalnummer = 3 Then
                     'Ramm ist gewählt
                     cbPV_R_param.Items.Clear()
                     cbPV_R_param.Enabled = False

@@ -4,7 +4,7 @@
 ' line and may be changed while it runs by Name=Wert lines on standard input.
 ' Aufruf: mono Geraet.exe <Port> [Modell=...] [Adresse=2] [Firmware=1.00] [Re=<Ω>] [Ze=<kΩ>]
 '         [Ce=<nF>] [U1=<V>] [U2=<V>] [U3=<V>] [T1=<°C>] [T2=<°C>] [Fehler=<Code>]
-'         [Anschluss=<Code>] [Sperre=0|1] [Stumm=0|1]
+'         [Anschluss=<Code>] [Sperre=0|1] [Stumm=0|1] [Tage=<clock ahead of this machine's>]
 Imports System.IO.Ports
 
 Module Geraet
@@ -19,13 +19,14 @@ Module Geraet
 
     Sub Main(ByVal args As String())
         For Each Standard As String In {"Modell=isoPV 1685- 4", "Adresse=2", "Firmware=1.00", "Re=100000", "Ze=500", "Ce=12000",
-                                        "U1=600", "U2=300", "U3=300", "T1=25", "T2=26", "Fehler=0", "Anschluss=0", "Sperre=0", "Stumm=0"}
+                                        "U1=600", "U2=300", "U3=300", "T1=25", "T2=26", "Fehler=0", "Anschluss=0", "Sperre=0", "Stumm=0", "Tage=0"}
             Setzen(Standard)
         Next
         For i As Integer = 1 To args.Length - 1
             Setzen(args(i))
         Next
         Werkseinstellung()
+        Versatz = TimeSpan.FromDays(Wert("Tage"))
 
         Dim Eingabe As New Threading.Thread(Sub()
                                                 Dim Zeile As String = Console.ReadLine()

@@ -1,0 +1,100 @@
+Imports iso1685_Set_v2
+
+''' <summary>Jobs 8 to 12 and 14: date/time, factory settings, self-test, history, bus log, homepage logo.</summary>
+Public Class FunktionenTests
+    Inherits Fenstertest
+
+    Private Shared Function Verbunden(ByVal g As Geraet, ByVal Sprache As Byte) As Form1
+        Dim f As Form1 = NeuesHauptfenster(Sprache)
+        Oberflaeche.Verbinden(f, g)
+        Return f
+    End Function
+
+    Private Shared Function Log(ByVal f As Form1) As String
+        Return Ui(Function() f.tb_Log.Text)
+    End Function
+
+    <Fact>
+    Public Sub Uhrzeit_SendetPcZeitUndLiestSieZurueck()
+        ' The stand-in's clock runs 400 days ahead; sending the PC time sets it right.
+        Using g As New Geraet("isoPV 1685RTU- 4", "Tage=400")
+            Dim f As Form1 = Verbunden(g, 0)
+            Ui(Sub() f.btn_Uhrzeit.PerformClick())
+            Dim Jetzt As Date = Date.Now
+            Assert.Contains("Datum/Uhrzeit >>>>>>>>>>>>>>>>> " & Jetzt.ToString("dd.MM.yyyy"), Log(f))
+            Assert.Matches(" \d\d:\d\d" & vbCrLf & "$", Log(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Uhrzeit_NurLesenBeiIsoPVUndIsoHY()
+        For Each Modell As String In {"isoPV 1685- 4", "isoHY 1685- 4"}
+            Using g As New Geraet(Modell, "Tage=400")
+                Dim f As Form1 = Verbunden(g, 1)
+                Assert.Equal("Read date/time from device", Ui(Function() f.btn_Uhrzeit.Text))
+                Ui(Sub() f.btn_Uhrzeit.PerformClick())
+                Assert.Contains("Date/Time >>>>>>>>>>>>>>>>>>>>> " & Date.Now.AddDays(400).ToString("dd.MM.yyyy"), Log(f))
+                Dispose()
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Werkseinstellung_SetztWerteZurueck()
+        Using g As New Geraet("isoHY 1685- 4")
+            Dim f As Form1 = Verbunden(g, 0)
+            Ui(Sub()
+                   f.btn_Kanal1.PerformClick()
+                   f.cbPV_R_param.SelectedIndex = 1
+                   f.tb_neuerWert.Text = "200"
+                   f.Button15.PerformClick()
+               End Sub)
+            Assert.Equal("Aktueller Wert: 200 kOhm", Ui(Function() f.lbl_Aktueller_Wert.Text))
+            Ui(Sub() f.btn_Werkseinstellung.PerformClick())
+            Assert.Equal("Aktueller Wert: ", Ui(Function() f.lbl_Aktueller_Wert.Text))
+            Assert.Contains("Werkseinstellungen wurden geladen.", Log(f))
+            Ui(Sub() f.btn_Kanal1.PerformClick())
+            Assert.Equal("Aktueller Wert: 40 kOhm", Ui(Function() f.lbl_Aktueller_Wert.Text))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Selbsttest_SendetTESTI()
+        Using g As New Geraet("iso 1685DP- 4")
+            Dim f As Form1 = Verbunden(g, 1)
+            Ui(Sub() f.btn_Selbsttest.PerformClick())
+            Assert.Contains(":;002:TESTI&", Log(f))
+            Assert.Contains("Selftest" & vbNewLine & "Please wait about 70 seconds...", Log(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Historie_SendetLCDCH()
+        Using g As New Geraet("isoHV 1685D- 4")
+            Dim f As Form1 = Verbunden(g, 0)
+            Ui(Sub() f.btn_HistorieLoeschen.PerformClick())
+            Assert.Contains(":;002:LCDCH&", Log(f))
+            Assert.Contains("Historienspeicher gelöscht.", Log(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Buslog_ZeigtRahmenUndAntworten()
+        Using g As New Geraet("isoPV 1685- 4")
+            Dim f As Form1 = Verbunden(g, 0)
+            Ui(Sub() f.btn_Kanal5.PerformClick())
+            ' The frame with its checksum, then the device's answer.
+            Assert.Matches(": :;002:REL\? 2&[^\r]+" & vbCr & vbCrLf & ".*: :;002:nc 2&[^\r]+", Log(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Logo_HandcursorBeimUeberfahren()
+        Dim f As Form1 = NeuesHauptfenster(0)
+        Dim Ereignis = Sub(Name As String) Ui(Sub() GetType(Control).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.PictureBox2, {EventArgs.Empty}))
+        Ereignis("OnMouseEnter")
+        Assert.Equal(Cursors.Hand, Ui(Function() f.Cursor))
+        Ereignis("OnMouseLeave")
+        Assert.Equal(Cursors.Arrow, Ui(Function() f.Cursor))
+    End Sub
+End Class

@@ -1,0 +1,119 @@
+Imports iso1685_Set_v2
+
+''' <summary>Jobs 6 and 7: channel selection and parameter writes, and the rules they rest on.</summary>
+Public Class KanalTests
+    Inherits Fenstertest
+
+    Private Shared Function Verbunden(ByVal g As Geraet, ByVal Sprache As Byte) As Form1
+        Dim f As Form1 = NeuesHauptfenster(Sprache)
+        Oberflaeche.Verbinden(f, g)
+        Return f
+    End Function
+
+    Private Shared Function Wert(ByVal f As Form1) As String
+        Return Ui(Function() f.lbl_Aktueller_Wert.Text)
+    End Function
+
+    ''' <summary>Enters a value (and the unit or mode in cbPV_R_param where index >= 0) and presses Button15.</summary>
+    Private Shared Sub Schreiben(ByVal f As Form1, ByVal Auswahl As Integer, ByVal Neu As String)
+        Ui(Sub()
+               If Auswahl >= 0 Then f.cbPV_R_param.SelectedIndex = Auswahl
+               f.tb_neuerWert.Text = Neu
+               f.Button15.PerformClick()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Kanalwahl_ZeigtBeschreibungUndWertAusDemGeraet()
+        Using g As New Geraet("isoPV 1685- 4")
+            Dim f As Form1 = Verbunden(g, 0)
+            Ui(Sub() f.btn_Kanal1.PerformClick())
+            Assert.Equal({"Ran 1 [CH1]", "200 Ω...1 MΩ", "10 kΩ"}, Ui(Function() {f.lbl_gewaehlter_Kanal.Text, f.lbl_Einstellbereich.Text, f.lbl_Standard.Text}))
+            Assert.Equal("Aktueller Wert: 10 kOhm", Wert(f))
+            Ui(Sub() f.btn_Kanal3.PerformClick())
+            Assert.Equal("Aktueller Wert: 1 // 500µF FAST", Wert(f))
+            Ui(Sub() f.btn_Kanal4.PerformClick())
+            Assert.Equal("Aktueller Wert: NC", Wert(f))
+            Ui(Sub() f.btn_Kanal7.PerformClick())
+            Assert.Equal("Aktueller Wert: on", Wert(f))
+            Assert.True(Warten(Function() f.tb_Messwert_Kanal1.Text = "100 kΩ"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Messprofil_ListeJeModell()
+        For Each Fall As String() In {New String() {"isoHV 1685D- 4", "1. Leistungskreise"}, New String() {"isoHY 1685- 4", "Elektrolyseur FAST"},
+                                      New String() {"iso 1685DP- 4", "1 // 500µF FAST"}, New String() {"isoPV 1685RTU- 4", "1 // 500µF FAST"}}
+            Using g As New Geraet(Fall(0))
+                Dim f As Form1 = Verbunden(g, 1)
+                ' Every - 4 model gets its English channel buttons.
+                Assert.Equal({"Ran 1 [CH1]", "Meas. profile [CH9]"}, Ui(Function() {f.btn_Kanal1.Text, f.btn_Kanal3.Text}))
+                Ui(Sub() f.btn_Kanal3.PerformClick())
+                Assert.Equal("Current value: " & Fall(1), Wert(f))
+                Dispose()
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub NeuVerbindenNachMessprofil()
+        Using g As New Geraet("isoPV 1685- 4")
+            Dim f As Form1 = Verbunden(g, 0)
+            Ui(Sub() f.btn_Kanal3.PerformClick())
+            Ui(Sub() f.btn_Trennen.PerformClick())
+            Ui(Sub() f.btn_Verbinden.PerformClick())
+            Assert.True(Ui(Function() f.Verbunden And f.btn_Trennen.Enabled))
+            Assert.True(Warten(Function() f.tb_Messwert_Kanal1.Text = "100 kΩ"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Schreiben_SchwelleUeberReGibtAlarm()
+        Using g As New Geraet("isoPV 1685- 4", "Re=100000")
+            Dim f As Form1 = Verbunden(g, 0)
+            Ui(Sub() f.btn_Kanal1.PerformClick())
+            Schreiben(f, 1, "150")
+            Assert.Equal("Aktueller Wert: 150 kOhm", Wert(f))
+            Assert.True(Warten(Function() f.ToolStripStatusLabel1.Text = "Status: ALARM aktiv!"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Schreiben_OhmRelaisUndFehlerspeicher()
+        Using g As New Geraet("isoHV 1685D- 4")
+            Dim f As Form1 = Verbunden(g, 1)
+            Ui(Sub() f.btn_Kanal2.PerformClick())
+            Schreiben(f, 0, "50000")
+            Assert.Equal("Current value: 50000 Ohm", Wert(f))
+            ' Relay K3 (channel 6) can be written on isoHV 1685D- 4: NCOT is index 3.
+            Ui(Sub() f.btn_Kanal6.PerformClick())
+            Schreiben(f, 3, "")
+            Assert.Equal("Current value: NCOT", Wert(f))
+            Ui(Sub() f.btn_Kanal7.PerformClick())
+            Schreiben(f, 1, "")
+            Assert.Equal("Current value: off", Wert(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FR5_SchreibenMitEinheit_UndParametriersperre()
+        Using g As New Geraet("iso 1685FR- 5", "Ce=100")
+            Dim f As Form1 = Verbunden(g, 0)
+            Ui(Sub() f.btn_Kanal3.PerformClick())
+            Assert.Equal("Aktueller Wert: 180 kΩ", Wert(f))
+            Schreiben(f, -1, "200")
+            Assert.Equal("Aktueller Wert: 200 kΩ", Wert(f))
+            Assert.False(Ui(Function() f.PictureBox1.Visible))
+            ' Ce 100 nF gives Xc = 64 kΩ, so Zan below 0.73 * 64 is sent without the hysteresis question.
+            Ui(Sub() f.btn_Kanal1.PerformClick())
+            Schreiben(f, -1, "30")
+            Assert.Equal("Aktueller Wert: 30 kΩ", Wert(f))
+
+            g.Setzen("Sperre=1")
+            Ui(Sub() f.btn_Kanal8.PerformClick())
+            Schreiben(f, -1, "300")
+            Assert.True(Ui(Function() f.PictureBox1.Visible))
+            Assert.Equal("Aktueller Wert: 125 V", Wert(f))
+        End Using
+    End Sub
+End Class
