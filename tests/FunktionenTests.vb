@@ -4,12 +4,6 @@ Imports iso1685_Set_v2
 Public Class FunktionenTests
     Inherits Fenstertest
 
-    Private Shared Function Verbunden(ByVal g As Geraet, ByVal Sprache As Byte) As Form1
-        Dim f As Form1 = NeuesHauptfenster(Sprache)
-        Oberflaeche.Verbinden(f, g)
-        Return f
-    End Function
-
     Private Shared Function Log(ByVal f As Form1) As String
         Return Ui(Function() f.tb_Log.Text)
     End Function
@@ -18,7 +12,7 @@ Public Class FunktionenTests
     Public Sub Uhrzeit_SendetPcZeitUndLiestSieZurueck()
         ' The stand-in's clock runs 400 days ahead; sending the PC time sets it right.
         Using g As New Geraet("isoPV 1685RTU- 4", "Tage=400")
-            Dim f As Form1 = Verbunden(g, 0)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub() f.btn_Uhrzeit.PerformClick())
             Dim Jetzt As Date = Date.Now
             Assert.Contains("Datum/Uhrzeit >>>>>>>>>>>>>>>>> " & Jetzt.ToString("dd.MM.yyyy"), Log(f))
@@ -30,7 +24,7 @@ Public Class FunktionenTests
     Public Sub Uhrzeit_NurLesenBeiIsoPVUndIsoHY()
         For Each Modell As String In {"isoPV 1685- 4", "isoHY 1685- 4"}
             Using g As New Geraet(Modell, "Tage=400")
-                Dim f As Form1 = Verbunden(g, 1)
+                Dim f As Form1 = VerbundenesFenster(g, 1)
                 Assert.Equal("Read date/time from device", Ui(Function() f.btn_Uhrzeit.Text))
                 Ui(Sub() f.btn_Uhrzeit.PerformClick())
                 Assert.Contains("Date/Time >>>>>>>>>>>>>>>>>>>>> " & Date.Now.AddDays(400).ToString("dd.MM.yyyy"), Log(f))
@@ -42,7 +36,7 @@ Public Class FunktionenTests
     <Fact>
     Public Sub Werkseinstellung_SetztWerteZurueck()
         Using g As New Geraet("isoHY 1685- 4")
-            Dim f As Form1 = Verbunden(g, 0)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub()
                    f.btn_Kanal1.PerformClick()
                    f.cbPV_R_param.SelectedIndex = 1
@@ -61,7 +55,7 @@ Public Class FunktionenTests
     <Fact>
     Public Sub Selbsttest_SendetTESTI()
         Using g As New Geraet("iso 1685DP- 4")
-            Dim f As Form1 = Verbunden(g, 1)
+            Dim f As Form1 = VerbundenesFenster(g, 1)
             Ui(Sub() f.btn_Selbsttest.PerformClick())
             Assert.Contains(":;002:TESTI&", Log(f))
             Assert.Contains("Selftest" & vbNewLine & "Please wait about 70 seconds...", Log(f))
@@ -71,7 +65,7 @@ Public Class FunktionenTests
     <Fact>
     Public Sub Historie_SendetLCDCH()
         Using g As New Geraet("isoHV 1685D- 4")
-            Dim f As Form1 = Verbunden(g, 0)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub() f.btn_HistorieLoeschen.PerformClick())
             Assert.Contains(":;002:LCDCH&", Log(f))
             Assert.Contains("Historienspeicher gelöscht.", Log(f))
@@ -81,7 +75,7 @@ Public Class FunktionenTests
     <Fact>
     Public Sub Buslog_ZeigtRahmenUndAntworten()
         Using g As New Geraet("isoPV 1685- 4")
-            Dim f As Form1 = Verbunden(g, 0)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub() f.btn_Kanal5.PerformClick())
             ' The frame with its checksum, then the device's answer.
             Assert.Matches(": :;002:REL\? 2&[^\r]+" & vbCr & vbCrLf & ".*: :;002:nc 2&[^\r]+", Log(f))

@@ -59,6 +59,13 @@ Public Module Oberflaeche
                   End Function)
     End Function
 
+    ''' <summary>A fresh main window in the given language, connected to the stand-in.</summary>
+    Public Function VerbundenesFenster(ByVal g As Geraet, ByVal Sprache As Byte) As Form1
+        Dim f As Form1 = NeuesHauptfenster(Sprache)
+        Verbinden(f, g)
+        Return f
+    End Function
+
     ''' <summary>Connects the window to the stand-in the way a user does: address, port, Verbinden.</summary>
     Public Sub Verbinden(ByVal f As Form1, ByVal g As Geraet)
         Ui(Sub()

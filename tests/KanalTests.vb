@@ -4,12 +4,6 @@ Imports iso1685_Set_v2
 Public Class KanalTests
     Inherits Fenstertest
 
-    Private Shared Function Verbunden(ByVal g As Geraet, ByVal Sprache As Byte) As Form1
-        Dim f As Form1 = NeuesHauptfenster(Sprache)
-        Oberflaeche.Verbinden(f, g)
-        Return f
-    End Function
-
     Private Shared Function Wert(ByVal f As Form1) As String
         Return Ui(Function() f.lbl_Aktueller_Wert.Text)
     End Function
@@ -26,7 +20,7 @@ Public Class KanalTests
     <Fact>
     Public Sub Kanalwahl_ZeigtBeschreibungUndWertAusDemGeraet()
         Using g As New Geraet("isoPV 1685- 4")
-            Dim f As Form1 = Verbunden(g, 0)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub() f.btn_Kanal1.PerformClick())
             Assert.Equal({"Ran 1 [CH1]", "200 Ω...1 MΩ", "10 kΩ"}, Ui(Function() {f.lbl_gewaehlter_Kanal.Text, f.lbl_Einstellbereich.Text, f.lbl_Standard.Text}))
             Assert.Equal("Aktueller Wert: 10 kOhm", Wert(f))
@@ -45,7 +39,7 @@ Public Class KanalTests
         For Each Fall As String() In {New String() {"isoHV 1685D- 4", "1. Leistungskreise"}, New String() {"isoHY 1685- 4", "Elektrolyseur FAST"},
                                       New String() {"iso 1685DP- 4", "1 // 500µF FAST"}, New String() {"isoPV 1685RTU- 4", "1 // 500µF FAST"}}
             Using g As New Geraet(Fall(0))
-                Dim f As Form1 = Verbunden(g, 1)
+                Dim f As Form1 = VerbundenesFenster(g, 1)
                 ' Every - 4 model gets its English channel buttons.
                 Assert.Equal({"Ran 1 [CH1]", "Meas. profile [CH9]"}, Ui(Function() {f.btn_Kanal1.Text, f.btn_Kanal3.Text}))
                 Ui(Sub() f.btn_Kanal3.PerformClick())
@@ -58,7 +52,7 @@ Public Class KanalTests
     <Fact>
     Public Sub NeuVerbindenNachMessprofil()
         Using g As New Geraet("isoPV 1685- 4")
-            Dim f As Form1 = Verbunden(g, 0)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub() f.btn_Kanal3.PerformClick())
             Ui(Sub() f.btn_Trennen.PerformClick())
             Ui(Sub() f.btn_Verbinden.PerformClick())
@@ -70,7 +64,7 @@ Public Class KanalTests
     <Fact>
     Public Sub Schreiben_SchwelleUeberReGibtAlarm()
         Using g As New Geraet("isoPV 1685- 4", "Re=100000")
-            Dim f As Form1 = Verbunden(g, 0)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub() f.btn_Kanal1.PerformClick())
             Schreiben(f, 1, "150")
             Assert.Equal("Aktueller Wert: 150 kOhm", Wert(f))
@@ -81,7 +75,7 @@ Public Class KanalTests
     <Fact>
     Public Sub Schreiben_OhmRelaisUndFehlerspeicher()
         Using g As New Geraet("isoHV 1685D- 4")
-            Dim f As Form1 = Verbunden(g, 1)
+            Dim f As Form1 = VerbundenesFenster(g, 1)
             Ui(Sub() f.btn_Kanal2.PerformClick())
             Schreiben(f, 0, "50000")
             Assert.Equal("Current value: 50000 Ohm", Wert(f))
@@ -98,7 +92,7 @@ Public Class KanalTests
     <Fact>
     Public Sub FR5_SchreibenMitEinheit_UndParametriersperre()
         Using g As New Geraet("iso 1685FR- 5", "Ce=100")
-            Dim f As Form1 = Verbunden(g, 0)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub() f.btn_Kanal3.PerformClick())
             Assert.Equal("Aktueller Wert: 180 kΩ", Wert(f))
             Schreiben(f, -1, "200")

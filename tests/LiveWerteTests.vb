@@ -7,8 +7,7 @@ Public Class LiveWerteTests
     <Fact>
     Public Sub Vier_WerteUndAlarm_UndZurueckAufGruen()
         Using g As New Geraet("isoPV 1685- 4", "Re=100000", "U1=600", "U2=310", "U3=290", "Ce=12345", "T1=31", "T2=32")
-            Dim f As Form1 = NeuesHauptfenster(0)
-            Verbinden(f, g)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Assert.True(Warten(Function() f.tb_Messwert_Kanal1.Text = "100 kΩ" And f.ToolStripStatusLabel1.Text = "Status: kein Fehler im Netz."))
             Assert.Equal({"600 V", "310 V", "290 V", "12.345 µF", "31 °C", "32 °C", "kein Fehler"},
                          Ui(Function() {f.tb_Messwert_Kanal8.Text, f.tb_Messwert_Kanal3.Text, f.tb_Messwert_Kanal2.Text, f.tb_Messwert_Kanal6.Text,
@@ -27,8 +26,7 @@ Public Class LiveWerteTests
     <Fact>
     Public Sub FR5_WerteUndAusloesung()
         Using g As New Geraet("iso 1685FR- 5", "Ze=20", "Re=1000000", "Ce=150", "U1=100", "T1=21", "T2=22", "Fehler=30")
-            Dim f As Form1 = NeuesHauptfenster(0)
-            Verbinden(f, g)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             ' Ze 20 kΩ is below channel 1's 25 kΩ: the active method trips.
             Assert.True(Warten(Function() f.ToolStripStatusLabel1.Text = "Status: Ausgelöst über aktives Verfahren. Auslösewert = 20 kΩ"))
             Assert.Equal({"20 kΩ", "150 nF", "ungültig", "1 nF", "E/KE", "100 V", "21 °C", "22 °C"},
@@ -46,8 +44,7 @@ Public Class LiveWerteTests
     <Fact>
     Public Sub GeraetAntwortetNicht_StatusUndStriche()
         Using g As New Geraet("isoHY 1685- 4")
-            Dim f As Form1 = NeuesHauptfenster(1)
-            Verbinden(f, g)
+            Dim f As Form1 = VerbundenesFenster(g, 1)
             Assert.True(Warten(Function() f.tb_Messwert_Kanal1.Text = "100 kΩ"))
             g.Setzen("Stumm=1")
             Assert.True(Warten(Function() f.ToolStripStatusLabel1.Text = "Device is not answering" And f.tb_Messwert_Kanal1.Text = "-"))

@@ -7,8 +7,7 @@ Public Class VerbindungTests
     <Fact>
     Public Sub Verbinden_ZeigtGeraetImTitelUndStartetUeberwachung()
         Using g As New Geraet("iso 1685FR- 5", "Firmware=2.05", "Adresse=12")
-            Dim f As Form1 = NeuesHauptfenster(1)
-            Verbinden(f, g)
+            Dim f As Form1 = VerbundenesFenster(g, 1)
             Assert.Equal("iso1685-Set V2.3 - connected to iso1685FR- 5 2.05", Ui(Function() f.Text))
             Assert.Equal({"Channel 1 [Zan]", "Ze"}, Ui(Function() {f.btn_Kanal1.Text, f.Label4.Text}))
             Assert.False(Ui(Function() f.btn_Kanal5.Enabled))
@@ -20,8 +19,7 @@ Public Class VerbindungTests
     <Fact>
     Public Sub Trennen_StopptUeberwachungUndSetztTitelZurueck_NeuVerbindenGeht()
         Using g As New Geraet("isoHV 1685D- 4")
-            Dim f As Form1 = NeuesHauptfenster(0)
-            Verbinden(f, g)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Assert.True(Warten(Function() f.ToolStripStatusLabel1.Text = "Status: kein Fehler im Netz."))
             Ui(Sub() f.btn_Trennen.PerformClick())
             Assert.Equal("iso1685-Set V2.3", Ui(Function() f.Text))
@@ -40,8 +38,7 @@ Public Class VerbindungTests
     <Fact>
     Public Sub Schliessen_TrenntVomGeraet()
         Using g As New Geraet("isoPV 1685- 4")
-            Dim f As Form1 = NeuesHauptfenster(0)
-            Verbinden(f, g)
+            Dim f As Form1 = VerbundenesFenster(g, 0)
             Assert.True(f.Verbunden)
             Ui(Sub() f.Close())
             Assert.False(f.Verbunden)
