@@ -31,6 +31,18 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub Startbildschirm_Abbrechen_SchliesstIhn()
+        ' StartUp is the program's main form, so closing it ends the program.
+        Dim s As StartUp = Ui(Function()
+                                  Dim Start As StartUp = iso1685_Set_v2.My.MyProject.Forms.StartUp
+                                  Start.Show()
+                                  Start.Button2.PerformClick()
+                                  Return Start
+                              End Function)
+        Assert.True(Ui(Function() s.IsDisposed))
+    End Sub
+
+    <Fact>
     Public Sub Hauptfenster_OeffnetGetrennt_MitPortliste()
         Dim f As Form1 = NeuesHauptfenster(0)
         Assert.Equal("Verbinden", Ui(Function() f.btn_Verbinden.Text))

@@ -40,10 +40,12 @@ Public Class VerbindungTests
         Using g As New Geraet("isoPV 1685- 4")
             Dim f As Form1 = VerbundenesFenster(g, 0)
             Assert.True(f.Verbunden)
+            ' The start screen, hidden behind the main window, is the program's main form.
+            Dim s As StartUp = Ui(Function() iso1685_Set_v2.My.MyProject.Forms.StartUp)
             Ui(Sub() f.Close())
             Assert.False(f.Verbunden)
             Assert.False(f.monitoring)
-            Assert.True(Ui(Function() f.IsDisposed))
+            Assert.True(Ui(Function() f.IsDisposed And s.IsDisposed))
         End Using
     End Sub
 
