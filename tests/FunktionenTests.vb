@@ -37,18 +37,14 @@ Public Class FunktionenTests
     Public Sub Werkseinstellung_SetztWerteZurueck()
         Using g As New Geraet("isoHY 1685- 4")
             Dim f As Form1 = VerbundenesFenster(g, 0)
-            Ui(Sub()
-                   f.btn_Kanal1.PerformClick()
-                   f.cbPV_R_param.SelectedIndex = 1
-                   f.tb_neuerWert.Text = "200"
-                   f.Button15.PerformClick()
-               End Sub)
-            Assert.Equal("Aktueller Wert: 200 kOhm", Ui(Function() f.lbl_Aktueller_Wert.Text))
+            Ui(Sub() f.btn_Kanal1.PerformClick())
+            Schreiben(f, 1, "200")
+            Assert.Equal("Aktueller Wert: 200 kOhm", AktuellerWert(f))
             Ui(Sub() f.btn_Werkseinstellung.PerformClick())
-            Assert.Equal("Aktueller Wert: ", Ui(Function() f.lbl_Aktueller_Wert.Text))
+            Assert.Equal("Aktueller Wert: ", AktuellerWert(f))
             Assert.Contains("Werkseinstellungen wurden geladen.", Log(f))
             Ui(Sub() f.btn_Kanal1.PerformClick())
-            Assert.Equal("Aktueller Wert: 40 kOhm", Ui(Function() f.lbl_Aktueller_Wert.Text))
+            Assert.Equal("Aktueller Wert: 40 kOhm", AktuellerWert(f))
         End Using
     End Sub
 

@@ -75,6 +75,19 @@ Public Module Oberflaeche
            End Sub)
     End Sub
 
+    Public Function AktuellerWert(ByVal f As Form1) As String
+        Return Ui(Function() f.lbl_Aktueller_Wert.Text)
+    End Function
+
+    ''' <summary>Enters a value (and the unit or mode in cbPV_R_param where index >= 0) and presses Button15.</summary>
+    Public Sub Schreiben(ByVal f As Form1, ByVal Auswahl As Integer, ByVal Neu As String)
+        Ui(Sub()
+               If Auswahl >= 0 Then f.cbPV_R_param.SelectedIndex = Auswahl
+               f.tb_neuerWert.Text = Neu
+               f.Button15.PerformClick()
+           End Sub)
+    End Sub
+
     ''' <summary>Sets the monitoring fields on the UI thread and runs the window's display update, as the monitoring loop does.</summary>
     Public Sub Anzeigen(ByVal f As Form1, ByVal Felder As Action)
         Ui(Sub()

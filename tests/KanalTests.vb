@@ -4,32 +4,19 @@ Imports iso1685_Set_v2
 Public Class KanalTests
     Inherits Fenstertest
 
-    Private Shared Function Wert(ByVal f As Form1) As String
-        Return Ui(Function() f.lbl_Aktueller_Wert.Text)
-    End Function
-
-    ''' <summary>Enters a value (and the unit or mode in cbPV_R_param where index >= 0) and presses Button15.</summary>
-    Private Shared Sub Schreiben(ByVal f As Form1, ByVal Auswahl As Integer, ByVal Neu As String)
-        Ui(Sub()
-               If Auswahl >= 0 Then f.cbPV_R_param.SelectedIndex = Auswahl
-               f.tb_neuerWert.Text = Neu
-               f.Button15.PerformClick()
-           End Sub)
-    End Sub
-
     <Fact>
     Public Sub Kanalwahl_ZeigtBeschreibungUndWertAusDemGeraet()
         Using g As New Geraet("isoPV 1685- 4")
             Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub() f.btn_Kanal1.PerformClick())
             Assert.Equal({"Ran 1 [CH1]", "200 Ω...1 MΩ", "10 kΩ"}, Ui(Function() {f.lbl_gewaehlter_Kanal.Text, f.lbl_Einstellbereich.Text, f.lbl_Standard.Text}))
-            Assert.Equal("Aktueller Wert: 10 kOhm", Wert(f))
+            Assert.Equal("Aktueller Wert: 10 kOhm", AktuellerWert(f))
             Ui(Sub() f.btn_Kanal3.PerformClick())
-            Assert.Equal("Aktueller Wert: 1 // 500µF FAST", Wert(f))
+            Assert.Equal("Aktueller Wert: 1 // 500µF FAST", AktuellerWert(f))
             Ui(Sub() f.btn_Kanal4.PerformClick())
-            Assert.Equal("Aktueller Wert: NC", Wert(f))
+            Assert.Equal("Aktueller Wert: NC", AktuellerWert(f))
             Ui(Sub() f.btn_Kanal7.PerformClick())
-            Assert.Equal("Aktueller Wert: on", Wert(f))
+            Assert.Equal("Aktueller Wert: on", AktuellerWert(f))
             Assert.True(Warten(Function() f.tb_Messwert_Kanal1.Text = "100 kΩ"))
         End Using
     End Sub
@@ -43,7 +30,7 @@ Public Class KanalTests
                 ' Every - 4 model gets its English channel buttons.
                 Assert.Equal({"Ran 1 [CH1]", "Meas. profile [CH9]"}, Ui(Function() {f.btn_Kanal1.Text, f.btn_Kanal3.Text}))
                 Ui(Sub() f.btn_Kanal3.PerformClick())
-                Assert.Equal("Current value: " & Fall(1), Wert(f))
+                Assert.Equal("Current value: " & Fall(1), AktuellerWert(f))
                 Dispose()
             End Using
         Next
@@ -67,7 +54,7 @@ Public Class KanalTests
             Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub() f.btn_Kanal1.PerformClick())
             Schreiben(f, 1, "150")
-            Assert.Equal("Aktueller Wert: 150 kOhm", Wert(f))
+            Assert.Equal("Aktueller Wert: 150 kOhm", AktuellerWert(f))
             Assert.True(Warten(Function() f.ToolStripStatusLabel1.Text = "Status: ALARM aktiv!"))
         End Using
     End Sub
@@ -78,14 +65,14 @@ Public Class KanalTests
             Dim f As Form1 = VerbundenesFenster(g, 1)
             Ui(Sub() f.btn_Kanal2.PerformClick())
             Schreiben(f, 0, "50000")
-            Assert.Equal("Current value: 50000 Ohm", Wert(f))
+            Assert.Equal("Current value: 50000 Ohm", AktuellerWert(f))
             ' Relay K3 (channel 6) can be written on isoHV 1685D- 4: NCOT is index 3.
             Ui(Sub() f.btn_Kanal6.PerformClick())
             Schreiben(f, 3, "")
-            Assert.Equal("Current value: NCOT", Wert(f))
+            Assert.Equal("Current value: NCOT", AktuellerWert(f))
             Ui(Sub() f.btn_Kanal7.PerformClick())
             Schreiben(f, 1, "")
-            Assert.Equal("Current value: off", Wert(f))
+            Assert.Equal("Current value: off", AktuellerWert(f))
         End Using
     End Sub
 
@@ -94,20 +81,20 @@ Public Class KanalTests
         Using g As New Geraet("iso 1685FR- 5", "Ce=100")
             Dim f As Form1 = VerbundenesFenster(g, 0)
             Ui(Sub() f.btn_Kanal3.PerformClick())
-            Assert.Equal("Aktueller Wert: 180 kΩ", Wert(f))
+            Assert.Equal("Aktueller Wert: 180 kΩ", AktuellerWert(f))
             Schreiben(f, -1, "200")
-            Assert.Equal("Aktueller Wert: 200 kΩ", Wert(f))
+            Assert.Equal("Aktueller Wert: 200 kΩ", AktuellerWert(f))
             Assert.False(Ui(Function() f.PictureBox1.Visible))
             ' Ce 100 nF gives Xc = 64 kΩ, so Zan below 0.73 * 64 is sent without the hysteresis question.
             Ui(Sub() f.btn_Kanal1.PerformClick())
             Schreiben(f, -1, "30")
-            Assert.Equal("Aktueller Wert: 30 kΩ", Wert(f))
+            Assert.Equal("Aktueller Wert: 30 kΩ", AktuellerWert(f))
 
             g.Setzen("Sperre=1")
             Ui(Sub() f.btn_Kanal8.PerformClick())
             Schreiben(f, -1, "300")
             Assert.True(Ui(Function() f.PictureBox1.Visible))
-            Assert.Equal("Aktueller Wert: 125 V", Wert(f))
+            Assert.Equal("Aktueller Wert: 125 V", AktuellerWert(f))
         End Using
     End Sub
 End Class
