@@ -41,6 +41,7 @@ Module BMS
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkCancel, "Fehler")
+            If MyComPort.IsOpen Then MyComPort.Close()
             Verbinden = False
         End Try
     End Function

@@ -125,10 +125,10 @@ Partial Public Class Form1
                         ' AppSprache 0 selects German and 1 English. Any other value leaves the
                         ' previous status text in place.
                         If Me.AppSprache = 0 Then
-                            Me.ToolStripStatusLabel1.Text = "Keine Antwort vom Gerät"
+                            Me.Invoke(Sub() Me.ToolStripStatusLabel1.Text = "Keine Antwort vom Gerät")
 
                         ElseIf Me.AppSprache = 1 Then
-                            Me.ToolStripStatusLabel1.Text = "Device is not answering"
+                            Me.Invoke(Sub() Me.ToolStripStatusLabel1.Text = "Device is not answering")
                         End If
 
                         ' The flag stays set until a later round gets an answer on every channel.
@@ -211,7 +211,7 @@ Partial Public Class Form1
                                       Me.ToolStripStatusLabel1.BackColor = Color.OrangeRed
                                   End Sub)
 
-                        Me.ToolStripStatusLabel1.Text = "Keine Antwort vom Gerät"
+                        Me.Invoke(Sub() Me.ToolStripStatusLabel1.Text = "Keine Antwort vom Gerät")
                         verbindungUnterbrochen = True
 
 

@@ -224,7 +224,7 @@ Partial Public Class Form1
                     End If
 
                     If tb_Messwert_Kanal7.InvokeRequired Then
-                        tb_Messwert_Kanal7.Invoke(New Action(Of String)(AddressOf UpdateGUI), alarmKanal7, alarmKanal5)
+                        tb_Messwert_Kanal7.Invoke(New Action(Of String)(AddressOf UpdateGUI), alarmKanal7)
                     Else
                         '--- Messwert für Kanal 8 abarbeiten ---
                         If AppSprache = 0 Then

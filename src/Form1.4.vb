@@ -45,9 +45,9 @@ Partial Public Class Form1
                     End Select
                 ElseIf AppSprache = 1 Then
                     Select Case Kanal
-                        Case 1 : lbl_gewaehlter_Kanal.Text = btn_Kanal1.Text : lbl_Bezeichnung.Text = "Response value Ran1" & vbNewLine & "(Alarm 1)" : lbl_Einstellbereich.Text = "200 Ω...1 MΩ" : lbl_Standard.Text = "10 kΩ"
+                        Case 1 : lbl_gewaehlter_Kanal.Text = btn_Kanal1.Text : lbl_Bezeichnung.Text = "Response value Ran1" & vbNewLine & "(Alarm 1)" : lbl_Einstellbereich.Text = "200 Ω...1 MΩ" : If (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4") Then lbl_Standard.Text = "10 kΩ" Else lbl_Standard.Text = "40 kΩ"
                             lbl_Schrittgroesse.Text = "1 Ω/1 kΩ"
-                        Case 2 : lbl_gewaehlter_Kanal.Text = btn_Kanal2.Text : lbl_Bezeichnung.Text = "Response value Ran2" & vbNewLine & "(Alarm 2)" : lbl_Einstellbereich.Text = "200 Ω...1 MΩ" : lbl_Standard.Text = "1 kΩ"
+                        Case 2 : lbl_gewaehlter_Kanal.Text = btn_Kanal2.Text : lbl_Bezeichnung.Text = "Response value Ran2" & vbNewLine & "(Alarm 2)" : lbl_Einstellbereich.Text = "200 Ω...1 MΩ" : If (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4") Then lbl_Standard.Text = "1 kΩ" Else lbl_Standard.Text = "10 kΩ"
                             lbl_Schrittgroesse.Text = "1 Ω/1 kΩ"
                         Case 3 : lbl_gewaehlter_Kanal.Text = btn_Kanal3.Text : lbl_Bezeichnung.Text = "Measurement profile" : lbl_Einstellbereich.Text = "See manual chapter" : lbl_Standard.Text = "-/-" : lbl_Schrittgroesse.Text = "-/-"
                         Case 4 : lbl_gewaehlter_Kanal.Text = btn_Kanal4.Text : lbl_Bezeichnung.Text = "Relay K1 (Alarm 1)" : lbl_Einstellbereich.Text = "no(oT) / normally open" & vbNewLine & "nc(oT) / normally closed" & vbNewLine & "(oT) = no switching while selftest" : lbl_Standard.Text = "nc / normally closed" : lbl_Schrittgroesse.Text = "-/-"

@@ -77,15 +77,15 @@ Partial Public Class Form1
                         ' Index 0 writes the threshold in ohms with TRSHE, and index 1 writes it
                         ' in kOhm with TRSH.
                         If aktiverKanal = 1 And cbPV_R_param.SelectedIndex = 0 Or aktiverKanal = 2 And cbPV_R_param.SelectedIndex = 0 Then
-                            ' CInt raises an exception on non-numeric text. An out-of-range value
+                            ' Text that is no number counts as out of range. An out-of-range value
                             ' sends nothing and only shows the valid range.
-                            If CInt(tb_neuerWert.Text) >= 200 And CInt(tb_neuerWert.Text) <= 60000 Then
+                            If IsNumeric(tb_neuerWert.Text) AndAlso CDbl(tb_neuerWert.Text) >= 200 AndAlso CDbl(tb_neuerWert.Text) <= 60000 Then
                                 Senden("TRSHE", tb_neuerWert.Text, True)
                             Else
                                 MsgBox("Gültiger Bereich: 200...60000 Ohm")
                             End If
                         ElseIf aktiverKanal = 1 And cbPV_R_param.SelectedIndex = 1 Or aktiverKanal = 2 And cbPV_R_param.SelectedIndex = 1 Then
-                            If CInt(tb_neuerWert.Text) >= 1 And CInt(tb_neuerWert.Text) <= 1000 Then
+                            If IsNumeric(tb_neuerWert.Text) AndAlso CDbl(tb_neuerWert.Text) >= 1 AndAlso CDbl(tb_neuerWert.Text) <= 1000 Then
                                 Senden("TRSH", tb_neuerWert.Text, True)
                             Else
                                 MsgBox("Gültiger Bereich: 1...1000 kOhm")
@@ -155,13 +155,13 @@ Partial Public Class Form1
                         End If
 
                         If aktiverKanal = 1 And cbPV_R_param.SelectedIndex = 0 Or aktiverKanal = 2 And cbPV_R_param.SelectedIndex = 0 Then
-                            If CInt(tb_neuerWert.Text) >= 200 And CInt(tb_neuerWert.Text) <= 60000 Then
+                            If IsNumeric(tb_neuerWert.Text) AndAlso CDbl(tb_neuerWert.Text) >= 200 AndAlso CDbl(tb_neuerWert.Text) <= 60000 Then
                                 Senden("TRSHE", tb_neuerWert.Text, True)
                             Else
                                 MsgBox("Valid range: 200...60000 Ohm")
                             End If
                         ElseIf aktiverKanal = 1 And cbPV_R_param.SelectedIndex = 1 Or aktiverKanal = 2 And cbPV_R_param.SelectedIndex = 1 Then
-                            If CInt(tb_neuerWert.Text) >= 1 And CInt(tb_neuerWert.Text) <= 1000 Then
+                            If IsNumeric(tb_neuerWert.Text) AndAlso CDbl(tb_neuerWert.Text) >= 1 AndAlso CDbl(tb_neuerWert.Text) <= 1000 Then
                                 Senden("TRSH", tb_neuerWert.Text, True)
                             Else
                                 MsgBox("Valid range: 1...1000 kOhm")
@@ -225,10 +225,10 @@ Partial Public Class Form1
                     If aktiverKanal = 1 Then
 
                         Dim Info As Double = XcBerechnen()
-                        ' Values at or above 73 % of XcBerechnen() trigger the warning. For
-                        ' example, with a result of 500 the warning starts at 365 kOhm, and 365 is
+                        ' Values above 73 % of XcBerechnen(), rounded, trigger the warning. For
+                        ' example, with a result of 500 the warning starts above 365 kOhm, and 365 is
                         ' the recommended maximum.
-                        If Int(tb_neuerWert.Text) >= Info * 0.73 Then
+                        If IsNumeric(tb_neuerWert.Text) AndAlso Int(tb_neuerWert.Text) > Math.Round(Info * 0.73) Then
                             Dim alt As String = "Der von Ihnen gewählte Ansprechwert Zan (" & tb_neuerWert.Text & " kOhm) liegt im Bereich der Hysterese. Das Gerät wird im Fehlerfall den Alarmzustand nicht eigenständig verlassen können (siehe Handbuch Kapitel 6.1.2)." & vbCrLf & vbCrLf & "Es wird ein Ansprechwert Zan ≤ " & Math.Round(Info * 0.73) & " kOhm empfohlen." & vbCrLf & vbCrLf & "Möchten Sie dennoch den Ansprechwert Zan auf " & tb_neuerWert.Text & " kOhm festlegen?"
                             ' DefaultButton2 makes No the default, so pressing Enter keeps the old
                             ' threshold. Yes leaves Abgefangen False and the value is sent.
@@ -302,8 +302,7 @@ Partial Public Class Form1
         ' The default name contains today's date in the current culture's short format.
         SaveFileDialog1.FileName = "iso1685-Set_Log_" & CStr(Date.Today)
         SaveFileDialog1.Filter = "txt(*.txt)| *.txt"
-        SaveFileDialog1.ShowDialog()
-        If SaveFileDialog1.FileName <> "" Then
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK And SaveFileDialog1.FileName <> "" Then
             ' OpenMode.Output creates the file or overwrites an existing one. File number 1 is
             ' held until FileClose.
             FileOpen(1, SaveFileDialog1.FileName, OpenMode.Output)

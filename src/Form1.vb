@@ -457,7 +457,7 @@ Partial Public Class Form1
                 lbl_Aktueller_Wert.Text = "Aktueller Wert: " & BMS.ReturnDataFilter(BMS.Senden("TRSH?", Kanalnummer, True)) & " -"
                 Exit Select
             Case Else
-                If (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4" Or GeraeteVollname = "isoHV 1685D- 4" Or GeraeteVollname = "iso 1685DP- 4" Or GeraeteVollname = "isoHY 1685- 4") And Kanalnummer = 1 Or Kanalnummer = 2 Then
+                If (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4" Or GeraeteVollname = "isoHV 1685D- 4" Or GeraeteVollname = "iso 1685DP- 4" Or GeraeteVollname = "isoHY 1685- 4") And (Kanalnummer = 1 Or Kanalnummer = 2) Then
                     'Sprache der Buchstaben, Erster if Zweig ist deutsche Sprache, else englische Sprache
                     cbPV_R_param.Enabled = True
                     Button15.Enabled = True
@@ -474,7 +474,7 @@ Partial Public Class Form1
                     ElseIf AppSprache = 1 Then
                         lbl_Aktueller_Wert.Text = "Current value: " & BMS.ReturnDataFilter(BMS.Senden("TRSH?", Kanalnummer, True)) & " " & BMS.ReturnEinheitFilter(BMS.Senden("TRSH?", Kanalnummer, False))
                     End If
-                ElseIf (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4" Or GeraeteVollname = "isoHV 1685D- 4" Or GeraeteVollname = "iso 1685DP- 4" Or GeraeteVollname = "isoHY 1685- 4") And Kanalnummer = 4 Or Kanalnummer = 5 Or Kanalnummer = 6 Then
+                ElseIf (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4" Or GeraeteVollname = "isoHV 1685D- 4" Or GeraeteVollname = "iso 1685DP- 4" Or GeraeteVollname = "isoHY 1685- 4") And (Kanalnummer = 4 Or Kanalnummer = 5 Or Kanalnummer = 6) Then
                     ' K3 (channel 6) is read-only except on isoHV 1685D- 4, and on iso 1685DP- 4
                     ' every relay is read-only.
                     If (Kanalnummer = 6 And GeraeteVollname <> "isoHV 1685D- 4") OrElse GeraeteVollname = "iso 1685DP- 4" Then

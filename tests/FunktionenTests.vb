@@ -75,6 +75,9 @@ Public Class FunktionenTests
             Ui(Sub() f.btn_Kanal5.PerformClick())
             ' The frame with its checksum, then the device's answer.
             Assert.Matches(": :;002:REL\? 2&[^\r]+" & vbCr & vbCrLf & ".*: :;002:nc 2&[^\r]+", Log(f))
+            ' Cancelling the save dialog writes no file.
+            Assert.NotNull(DialogSchliessen(f, Sub() f.btn_Log_speichern.PerformClick()))
+            Assert.False(IO.File.Exists(Ui(Function() f.SaveFileDialog1.FileName)))
         End Using
     End Sub
 

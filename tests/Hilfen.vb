@@ -88,6 +88,35 @@ Public Module Oberflaeche
            End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Runs the action on the UI thread without waiting for it, as a click does, closes the dialog that
+    ''' it opens (a message box or the save dialog) and gives the dialog's caption, or Nothing where none
+    ''' opened. An exception of the action fails the test.
+    ''' </summary>
+    Public Function DialogSchliessen(ByVal f As Form1, ByVal Aktion As Action) As String
+        Dim Fertig As New ManualResetEvent(False)
+        Dim Fehler As Exception = Nothing
+        Dim Titel As String = Nothing
+        f.BeginInvoke(New Action(Sub()
+                                     Try
+                                         Aktion()
+                                     Catch ex As Exception
+                                         Fehler = ex
+                                     Finally
+                                         Fertig.Set()
+                                     End Try
+                                 End Sub))
+        Do Until Fertig.WaitOne(100)
+            Ui(Sub()
+                   For Each d As Form In Application.OpenForms
+                       If Not TypeOf d Is Form1 And Not TypeOf d Is StartUp Then Titel = d.Text : d.Close() : Exit For
+                   Next
+               End Sub)
+        Loop
+        If Fehler IsNot Nothing Then Throw Fehler
+        Return Titel
+    End Function
+
     ''' <summary>Sets the monitoring fields on the UI thread and runs the window's display update, as the monitoring loop does.</summary>
     Public Sub Anzeigen(ByVal f As Form1, ByVal Felder As Action)
         Ui(Sub()

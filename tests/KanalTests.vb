@@ -56,6 +56,10 @@ Public Class KanalTests
             Schreiben(f, 1, "150")
             Assert.Equal("Aktueller Wert: 150 kOhm", AktuellerWert(f))
             Assert.True(Warten(Function() f.ToolStripStatusLabel1.Text = "Status: ALARM aktiv!"))
+            ' Text that is no number shows the valid range, and monitoring goes on.
+            Assert.NotNull(DialogSchliessen(f, Sub() Schreiben(f, 1, "abc")))
+            g.Setzen("Re=200000")
+            Assert.True(Warten(Function() f.tb_Messwert_Kanal1.Text = "200 kΩ"))
         End Using
     End Sub
 
