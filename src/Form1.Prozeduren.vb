@@ -1,16 +1,22 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
+    Dim thrd As Threading.Thread
+    Public AppSprache As Byte
+    Public GeraeteVollname As String
+    Public Adresse As Byte
     ''' <summary>
     ''' monitoring and thrdAbort are plain fields read by the worker thread and set from the UI
     ''' thread.
     ''' </summary>
-    Dim thrd As Threading.Thread : Public AppSprache As Byte : Public GeraeteVollname As String : Public Adresse As Byte : Public monitoring, thrdAbort As Boolean
+    Public monitoring, thrdAbort As Boolean
 
+    Private _Verbunden As Boolean
+    Public aktiverKanal As Byte
     ''' <summary>
     ''' messwertKanal2 holds the channel 2 reading as text, in nF, and is parsed by XcBerechnen.
     ''' </summary>
-    Private Verbunden1 As Boolean : Public aktiverKanal As Byte : Public messwertKanal2 As String
+    Public messwertKanal2 As String
 
 #Region "--- Formprozeduren ---"
     ''' <summary>

@@ -4,13 +4,12 @@ Partial Public Class Form1
 
     Public Property Verbunden() As Boolean
         Get
-            Return Verbunden1
+            Return _Verbunden
         End Get
         Set(ByVal value As Boolean)
-            Dim VerbundenSTATUS As Boolean = True
             ' The field is written before the Select reads the property back, so the branch
             ' follows the new value.
-            Verbunden1 = value
+            _Verbunden = value
             Debug.WriteLine(Verbunden)
             Select Case (Verbunden)
                 Case (False)
@@ -24,8 +23,7 @@ Partial Public Class Form1
                     btn_Trennen.Enabled = False
                     cb_Adresse.Enabled = True
                     cb_COMPort.Enabled = True
-                ' VerbundenSTATUS is always True, so this branch is the connected case.
-                Case (VerbundenSTATUS)
+                Case (True)
                     ' Parametriergruppnebox aktivieren
                     GroupBox2.Enabled = True
                     GroupBox3.Enabled = True
