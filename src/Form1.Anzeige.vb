@@ -29,7 +29,7 @@ Partial Public Class Form1
                         tb_Messwert_Kanal1.Invoke(New Action(Of String)(AddressOf UpdateGUI), messwertKanal1)
                     Else
                         '--- Warnstatus bearbeiten ---
-                        If AppSprache = 0 Then
+                        If AppSprache = Sprache.Deutsch Then
                             ' alarmKanal1 takes priority for the status text; alarmKanal2 alone
                             ' gives the prewarning text.
                             If alarmKanal1 <> "no 0" Or alarmKanal2 <> "no 0" Then
@@ -50,7 +50,7 @@ Partial Public Class Form1
                                     ToolStripStatusLabel1.Text = "Status: kein Fehler im Netz."
                                 End If
                             End If
-                        ElseIf AppSprache = 1 Then
+                        ElseIf AppSprache = Sprache.Englisch Then
                             If alarmKanal1 <> "no 0" Or alarmKanal2 <> "no 0" Then
                                 warnung = True
                                 If alarmKanal1 <> "no 0" Then
@@ -227,7 +227,7 @@ Partial Public Class Form1
                         tb_Messwert_Kanal7.Invoke(New Action(Of String)(AddressOf UpdateGUI), alarmKanal7)
                     Else
                         '--- Messwert für Kanal 8 abarbeiten ---
-                        If AppSprache = 0 Then
+                        If AppSprache = Sprache.Deutsch Then
                             ' A device fault is shown first, also when the E/KE code is set too;
                             ' only with both codes "0" does the field show the no-error text.
                             If alarmKanal7 <> "0" Then
@@ -269,7 +269,7 @@ Partial Public Class Form1
                                     ToolStripStatusLabel1.Text = "Status: kein Fehler im Netz."
                                 End If
                             End If
-                        ElseIf AppSprache = 1 Then
+                        ElseIf AppSprache = Sprache.Englisch Then
                             If alarmKanal7 <> "0" Then
 
                                 alarmKanal7 = alarmKanal7

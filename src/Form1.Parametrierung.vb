@@ -14,7 +14,7 @@ Partial Public Class Form1
     Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         Select Case GeraeteVollname
             Case "isoPV 1685- 4", "isoPV 1685RTU- 4", "isoHV 1685D- 4", "iso 1685DP- 4", "isoHY 1685- 4"
-                If AppSprache = 0 Then
+                If AppSprache = Sprache.Deutsch Then
                     ' A label of exactly 16 characters holds only the "Aktueller Wert: " prefix
                     ' (15: "Current value: "), so no channel value has been loaded yet.
                     If lbl_Aktueller_Wert.Text.Length = 16 Then
@@ -109,7 +109,7 @@ Partial Public Class Form1
                         ' range error.
                         Thread_starten()
                     End If
-                ElseIf AppSprache = 1 Then
+                ElseIf AppSprache = Sprache.Englisch Then
                     If lbl_Aktueller_Wert.Text.Length = 15 Then
                         MsgBox("Please choose a channel for parameterization!", MsgBoxStyle.OkOnly, "Error")
                     ElseIf tb_neuerWert.Text <= "" And tb_neuerWert.Enabled = True Then
@@ -286,12 +286,12 @@ Partial Public Class Form1
         ' Polling must be stopped first so the reset command is not interleaved with background
         ' queries.
         Senden("DEFLT", "", True)
-        If AppSprache = 0 Then
+        If AppSprache = Sprache.Deutsch Then
             ' The label is reset to its bare prefix, so a parameter write is refused until a
             ' channel is chosen again.
             lbl_Aktueller_Wert.Text = "Aktueller Wert: "
             UICom.Log(vbNewLine & "Werkseinstellungen wurden geladen.")
-        ElseIf AppSprache = 1 Then
+        ElseIf AppSprache = Sprache.Englisch Then
             lbl_Aktueller_Wert.Text = "Current value: "
             UICom.Log(vbNewLine & "Factory settings loaded.")
         End If
@@ -339,10 +339,10 @@ Partial Public Class Form1
         ' The device runs its self-test for about 70 seconds. Polling resumes at once, and the log
         ' tells the user to wait.
         Senden("TESTI", "", True)
-        If AppSprache = 0 Then
+        If AppSprache = Sprache.Deutsch Then
             lbl_Aktueller_Wert.Text = "Aktueller Wert: "
             UICom.Log(vbNewLine & "Selbsttest ISOMETER" & vbNewLine & "Bitte 70 Sekunden warten...")
-        ElseIf AppSprache = 1 Then
+        ElseIf AppSprache = Sprache.Englisch Then
             lbl_Aktueller_Wert.Text = "Current value: "
             UICom.Log(vbNewLine & "Selftest" & vbNewLine & "Please wait about 70 seconds...")
         End If
@@ -366,10 +366,10 @@ Partial Public Class Form1
         ' Clears the device's history memory. The same stop-send-restart order as the other
         ' commands keeps the serial traffic from overlapping.
         Senden("LCDCH", "", True)
-        If AppSprache = 0 Then
+        If AppSprache = Sprache.Deutsch Then
             lbl_Aktueller_Wert.Text = "Aktueller Wert: "
             UICom.Log(vbNewLine & "Historienspeicher gelöscht.")
-        ElseIf AppSprache = 1 Then
+        ElseIf AppSprache = Sprache.Englisch Then
             lbl_Aktueller_Wert.Text = "Current value: "
             UICom.Log(vbNewLine & "History logger deleted.")
         End If

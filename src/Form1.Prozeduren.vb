@@ -31,7 +31,7 @@ Partial Public Class Form1
             Case "isoPV 1685- 4", "isoPV 1685RTU- 4", "isoHV 1685D- 4", "iso 1685DP- 4", "isoHY 1685- 4"
                 ' Only languages 0 and 1 are handled. For other values these models leave the
                 ' labels as they were.
-                If AppSprache = 0 Then
+                If AppSprache = Sprache.Deutsch Then
                     Select Case Kanal
                         Case 1 : lbl_gewaehlter_Kanal.Text = btn_Kanal1.Text : lbl_Bezeichnung.Text = "Isolation Ansprechwert Ran1" & vbNewLine & "(Vorwarnung)" : lbl_Einstellbereich.Text = "200 Ω...1 MΩ" : If (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4") Then lbl_Standard.Text = "10 kΩ" Else lbl_Standard.Text = "40 kΩ"
                             lbl_Schrittgroesse.Text = "1 kΩ"
@@ -49,7 +49,7 @@ Partial Public Class Form1
                         Case 12 : lbl_gewaehlter_Kanal.Text = btn_Kanal12.Text : lbl_Bezeichnung.Text = "" : lbl_Einstellbereich.Text = "" : lbl_Standard.Text = "" : lbl_Schrittgroesse.Text = ""
                         Case Else : lbl_gewaehlter_Kanal.Text = "" : lbl_Bezeichnung.Text = "" : lbl_Einstellbereich.Text = "" : lbl_Standard.Text = "" : lbl_Schrittgroesse.Text = vbNewLine & "Bitte Kanal auswählen"
                     End Select
-                ElseIf AppSprache = 1 Then
+                ElseIf AppSprache = Sprache.Englisch Then
                     Select Case Kanal
                         Case 1 : lbl_gewaehlter_Kanal.Text = btn_Kanal1.Text : lbl_Bezeichnung.Text = "Response value Ran1" & vbNewLine & "(Alarm 1)" : lbl_Einstellbereich.Text = "200 Ω...1 MΩ" : If (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4") Then lbl_Standard.Text = "10 kΩ" Else lbl_Standard.Text = "40 kΩ"
                             lbl_Schrittgroesse.Text = "1 Ω/1 kΩ"
@@ -123,7 +123,7 @@ Partial Public Class Form1
             ' Verbunden is only ever set here on success. A failed connect leaves its previous
             ' value.
             If BMS.Verbinden(cb_COMPort.Text) = True Then Verbunden = True
-        Else : If AppSprache = 0 Then MsgBox("Es wurde kein COM-Port gewählt") Else If AppSprache = 1 Then MsgBox("Please choose a COM-Port")
+        Else : If AppSprache = Sprache.Deutsch Then MsgBox("Es wurde kein COM-Port gewählt") Else If AppSprache = Sprache.Englisch Then MsgBox("Please choose a COM-Port")
         End If
     End Sub
 
@@ -141,12 +141,12 @@ Partial Public Class Form1
 
     Private Sub btn_Log_loeschen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Log_loeschen.Click
         Dim MsgBoxResult As MsgBoxResult
-        If AppSprache = 0 Then
+        If AppSprache = Sprache.Deutsch Then
             MsgBoxResult = MsgBox("Wollen Sie das Buskommunkationsfenster leeren?", vbYesNo, "Frage")
-        ElseIf AppSprache = 1 Then
+        ElseIf AppSprache = Sprache.Englisch Then
             MsgBoxResult = MsgBox("Do you wand to clear the bus communication log?", vbYesNo, "Question")
         End If
-        ' If AppSprache is neither 0 nor 1, no dialog is shown and the result stays 0, which
+        ' If AppSprache is neither Deutsch nor Englisch, no dialog is shown and the result stays 0, which
         ' matches neither Yes nor No, so the log is kept.
         Select Case MsgBoxResult
             Case MsgBoxResult.Yes
@@ -211,8 +211,8 @@ Partial Public Class Form1
         ' Replies shorter than 3 digits are not padded and yield short or empty parts without an
         ' error.
         Dim zeitDatum As String = String.Format("{0}.{1}.{2} {3}:{4}", Mid(datum, 1, 2), Mid(datum, 3, 2), jahr, Mid(zeit, 1, 2), Mid(zeit, 3, 2))
-        If AppSprache = 0 Then UICom.Log("Datum/Uhrzeit >>>>>>>>>>>>>>>>> " & zeitDatum)
-        If AppSprache = 1 Then UICom.Log("Date/Time >>>>>>>>>>>>>>>>>>>>> " & zeitDatum)
+        If AppSprache = Sprache.Deutsch Then UICom.Log("Datum/Uhrzeit >>>>>>>>>>>>>>>>> " & zeitDatum)
+        If AppSprache = Sprache.Englisch Then UICom.Log("Date/Time >>>>>>>>>>>>>>>>>>>>> " & zeitDatum)
     End Sub
 
 #End Region

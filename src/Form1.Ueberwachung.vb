@@ -122,12 +122,12 @@ Partial Public Class Form1
                                       Me.ToolStripStatusLabel1.BackColor = Color.OrangeRed
                                   End Sub)
 
-                        ' AppSprache 0 selects German and 1 English. Any other value leaves the
+                        ' Deutsch and Englisch are handled. Any other value of AppSprache leaves the
                         ' previous status text in place.
-                        If Me.AppSprache = 0 Then
+                        If Me.AppSprache = Sprache.Deutsch Then
                             Me.Invoke(Sub() Me.ToolStripStatusLabel1.Text = "Keine Antwort vom Gerät")
 
-                        ElseIf Me.AppSprache = 1 Then
+                        ElseIf Me.AppSprache = Sprache.Englisch Then
                             Me.Invoke(Sub() Me.ToolStripStatusLabel1.Text = "Device is not answering")
                         End If
 

@@ -36,11 +36,11 @@ Partial Public Class Form1
                     cb_Adresse.Enabled = False
                     cb_COMPort.Enabled = False
 
-                    If AppSprache = 0 Then
+                    If AppSprache = Sprache.Deutsch Then
                         ' The suffix is appended to the current title, not replacing it. Spaces
                         ' are removed from devName only here; GeraeteVollname below keeps them.
                         Text += " - verbunden mit " & Replace(BMS.devName, " ", "") & BMS.devVersion & " " & BMS.devSWVersion
-                    ElseIf AppSprache = 1 Then
+                    ElseIf AppSprache = Sprache.Englisch Then
                         Text += " - connected to " & Replace(BMS.devName, " ", "") & BMS.devVersion & " " & BMS.devSWVersion
                     End If
 
@@ -61,9 +61,9 @@ Partial Public Class Form1
                             Catch ex As Exception
 
                             End Try
-                            If AppSprache = 0 Then
+                            If AppSprache = Sprache.Deutsch Then
                                 btn_Uhrzeit.Text = "Datum/Uhrzeit aus Gerät lesen"
-                            ElseIf AppSprache = 1 Then
+                            ElseIf AppSprache = Sprache.Englisch Then
                                 btn_Uhrzeit.Text = "Read date/time from device"
                             End If
                             btn_Selbsttest.Enabled = True
@@ -80,9 +80,9 @@ Partial Public Class Form1
                             End Try
 
 
-                            If AppSprache = 0 Then
+                            If AppSprache = Sprache.Deutsch Then
                                 btn_Uhrzeit.Text = "PC-Zeit an Gerät senden"
-                            ElseIf AppSprache = 1 Then
+                            ElseIf AppSprache = Sprache.Englisch Then
                                 btn_Uhrzeit.Text = "Send date/time to device"
                             End If
                             btn_Selbsttest.Enabled = True
@@ -113,7 +113,7 @@ Partial Public Class Form1
     Private Sub FormBeschriften(ByVal Geraet As String)
         'Pruft, welches Gerät angeschlossen ist und passt die Beschriftung dementsprechend an
         'isoXX 1685-4 Geräte
-        If (Geraet = "isoPV 1685- 4" Or Geraet = "isoPV 1685RTU- 4" Or Geraet = "isoHV 1685D- 4" Or Geraet = "iso 1685DP- 4" Or Geraet = "isoHY 1685- 4") And AppSprache = 0 Then
+        If (Geraet = "isoPV 1685- 4" Or Geraet = "isoPV 1685RTU- 4" Or Geraet = "isoHV 1685D- 4" Or Geraet = "iso 1685DP- 4" Or Geraet = "isoHY 1685- 4") And AppSprache = Sprache.Deutsch Then
             GroupBox2.Text = "Parameter"
             btn_Kanal1.Text = "Ran 1 [CH1]"
             btn_Kanal1.Enabled = True
@@ -161,7 +161,7 @@ Partial Public Class Form1
             Label14.Text = "Temperatur L+"
             Label15.Text = "Temperatur L-"
         End If
-        If (Geraet = "isoPV 1685- 4" Or Geraet = "isoPV 1685RTU- 4" Or Geraet = "isoHV 1685D- 4" Or Geraet = "iso 1685DP- 4" Or Geraet = "isoHY 1685- 4") And AppSprache = 1 Then
+        If (Geraet = "isoPV 1685- 4" Or Geraet = "isoPV 1685RTU- 4" Or Geraet = "isoHV 1685D- 4" Or Geraet = "iso 1685DP- 4" Or Geraet = "isoHY 1685- 4") And AppSprache = Sprache.Englisch Then
             GroupBox2.Text = "Parameters"
             btn_Kanal1.Text = "Ran 1 [CH1]"
             btn_Kanal1.Enabled = True
@@ -209,7 +209,7 @@ Partial Public Class Form1
         End If
 
         'isoFR 5 Geräte
-        If Geraet = "iso 1685FR- 5" And AppSprache = 0 Then
+        If Geraet = "iso 1685FR- 5" And AppSprache = Sprache.Deutsch Then
             GroupBox2.Text = "Kanalauswahl"
             btn_Kanal1.Text = "Kanal 1 [Zan]"
             btn_Kanal1.Enabled = True
@@ -247,7 +247,7 @@ Partial Public Class Form1
             Label15.Text = "Temperatur L"
         End If
 
-        If Geraet = "iso 1685FR- 5" And AppSprache = 1 Then
+        If Geraet = "iso 1685FR- 5" And AppSprache = Sprache.Englisch Then
             GroupBox2.Text = "Select channel"
             btn_Kanal1.Text = "Channel 1 [Zan]"
             btn_Kanal1.Enabled = True
@@ -304,7 +304,7 @@ Partial Public Class Form1
     End Sub
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
         Select Case AppSprache
-            Case 0
+            Case Sprache.Deutsch
                 GroupBox1.Text = "Verbindung"
                 Label1.Text = "Adresse"
                 Label2.Text = "COM-Port"
@@ -330,7 +330,7 @@ Partial Public Class Form1
                 ToolTip4.SetToolTip(btn_Selbsttest, "Selbsttest Isometer")
                 ToolTip5.SetToolTip(btn_HistorieLoeschen, "Historienspeicher löschen")
 
-            Case 1
+            Case Sprache.Englisch
                 GroupBox1.Text = "Connection"
                 Label1.Text = "Address"
                 Label2.Text = "COM-Port"
@@ -465,11 +465,11 @@ Partial Public Class Form1
                     cbPV_R_param.Items.AddRange(Auswahl)
                     cbPV_R_param.SelectedIndex = 0
 
-                    If AppSprache = 0 Then
+                    If AppSprache = Sprache.Deutsch Then
                         ' The same query goes out twice: once with True for the value and once
                         ' with False for the unit, so two bus round trips per display.
                         lbl_Aktueller_Wert.Text = "Aktueller Wert: " & BMS.ReturnDataFilter(BMS.Senden("TRSH?", Kanalnummer, True)) & " " & BMS.ReturnEinheitFilter(BMS.Senden("TRSH?", Kanalnummer, False))
-                    ElseIf AppSprache = 1 Then
+                    ElseIf AppSprache = Sprache.Englisch Then
                         lbl_Aktueller_Wert.Text = "Current value: " & BMS.ReturnDataFilter(BMS.Senden("TRSH?", Kanalnummer, True)) & " " & BMS.ReturnEinheitFilter(BMS.Senden("TRSH?", Kanalnummer, False))
                     End If
                 ElseIf (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4" Or GeraeteVollname = "isoHV 1685D- 4" Or GeraeteVollname = "iso 1685DP- 4" Or GeraeteVollname = "isoHY 1685- 4") And (Kanalnummer = 4 Or Kanalnummer = 5 Or Kanalnummer = 6) Then
@@ -488,11 +488,11 @@ Partial Public Class Form1
                     cbPV_R_param.Items.AddRange(Auswahl)
                     cbPV_R_param.SelectedIndex = 0
 
-                    If AppSprache = 0 Then
+                    If AppSprache = Sprache.Deutsch Then
                         ' Relay number is Kanalnummer - 3: buttons 4, 5 and 6 query relays 1, 2
                         ' and 3, whatever their labels say.
                         lbl_Aktueller_Wert.Text = "Aktueller Wert: " & BMS.ReturnEinheitFilter(BMS.Senden("REL?", Kanalnummer - 3, True)).ToString.ToUpper
-                    ElseIf AppSprache = 1 Then
+                    ElseIf AppSprache = Sprache.Englisch Then
                         lbl_Aktueller_Wert.Text = "Current value: " & BMS.ReturnEinheitFilter(BMS.Senden("REL?", Kanalnummer - 3, True)).ToString.ToUpper
                     End If
                 ElseIf (GeraeteVollname = "isoPV 1685- 4" Or GeraeteVollname = "isoPV 1685RTU- 4" Or GeraeteVollname = "isoHV 1685D- 4" Or GeraeteVollname = "iso 1685DP- 4" Or GeraeteVollname = "isoHY 1685- 4") And Kanalnummer = 3 Then
@@ -538,10 +538,10 @@ Partial Public Class Form1
                     ' t is a String used as an array index and is converted implicitly. A
                     ' non-numeric reply, or a number above the upper bound of ProfilTyp, throws.
                     Dim t As String = BMS.ReturnDataFilter(BMS.Senden("TRSH?", 9, True))
-                    If AppSprache = 0 Then
+                    If AppSprache = Sprache.Deutsch Then
 
                         lbl_Aktueller_Wert.Text = "Aktueller Wert: " & ProfilTyp(t)
-                    ElseIf AppSprache = 1 Then
+                    ElseIf AppSprache = Sprache.Englisch Then
                         lbl_Aktueller_Wert.Text = "Current value: " & ProfilTyp(t)
                     End If
                 End If
@@ -557,9 +557,9 @@ Partial Public Class Form1
                     cbPV_R_param.Items.AddRange(Auswahl)
                     cbPV_R_param.SelectedIndex = 0
 
-                    If AppSprache = 0 Then
+                    If AppSprache = Sprache.Deutsch Then
                         lbl_Aktueller_Wert.Text = "Aktueller Wert: " & BMS.ReturnEinheitFilter(BMS.Senden("MEM?", 1, True))
-                    ElseIf AppSprache = 1 Then
+                    ElseIf AppSprache = Sprache.Englisch Then
                         lbl_Aktueller_Wert.Text = "Current value: " & BMS.ReturnEinheitFilter(BMS.Senden("MEM?", 1, True))
                     End If
                 End If
