@@ -182,24 +182,24 @@ Partial Public Class Form1
                     End If
                 End If
             Case "iso 1685FR- 5"
-                ' col is the unit appended to the read-back value, since FR-5 replies are shown
+                ' Einheit is the unit appended to the read-back value, since FR-5 replies are shown
                 ' through ReturnDataFilter only. Channels without an entry show no unit.
-                Dim col As String = ""
+                Dim Einheit As String = ""
                 Select Case aktiverKanal
                     Case 1
-                        col = "kΩ"
+                        Einheit = "kΩ"
                     Case 3
-                        col = "kΩ"
+                        Einheit = "kΩ"
                     Case 2
-                        col = "nF"
+                        Einheit = "nF"
                     Case 8
-                        col = "V"
+                        Einheit = "V"
                     Case 9
-                        col = "%"
+                        Einheit = "%"
                     Case 12
-                        col = "-"
+                        Einheit = "-"
                     Case Else
-                        col = ""
+                        Einheit = ""
                 End Select
                 If lbl_Aktueller_Wert.Text.Length <= 16 Then
                     MsgBox("Es wurde kein Kanal zum parametrieren ausgewählt!", MsgBoxStyle.OkOnly, "Fehler")
@@ -229,10 +229,10 @@ Partial Public Class Form1
                         ' example, with a result of 500 the warning starts above 365 kOhm, and 365 is
                         ' the recommended maximum.
                         If IsNumeric(tb_neuerWert.Text) AndAlso Int(tb_neuerWert.Text) > Math.Round(Info * 0.73) Then
-                            Dim alt As String = "Der von Ihnen gewählte Ansprechwert Zan (" & tb_neuerWert.Text & " kOhm) liegt im Bereich der Hysterese. Das Gerät wird im Fehlerfall den Alarmzustand nicht eigenständig verlassen können (siehe Handbuch Kapitel 6.1.2)." & vbCrLf & vbCrLf & "Es wird ein Ansprechwert Zan ≤ " & Math.Round(Info * 0.73) & " kOhm empfohlen." & vbCrLf & vbCrLf & "Möchten Sie dennoch den Ansprechwert Zan auf " & tb_neuerWert.Text & " kOhm festlegen?"
+                            Dim Meldung As String = "Der von Ihnen gewählte Ansprechwert Zan (" & tb_neuerWert.Text & " kOhm) liegt im Bereich der Hysterese. Das Gerät wird im Fehlerfall den Alarmzustand nicht eigenständig verlassen können (siehe Handbuch Kapitel 6.1.2)." & vbCrLf & vbCrLf & "Es wird ein Ansprechwert Zan ≤ " & Math.Round(Info * 0.73) & " kOhm empfohlen." & vbCrLf & vbCrLf & "Möchten Sie dennoch den Ansprechwert Zan auf " & tb_neuerWert.Text & " kOhm festlegen?"
                             ' DefaultButton2 makes No the default, so pressing Enter keeps the old
                             ' threshold. Yes leaves Abgefangen False and the value is sent.
-                            Select Case MsgBox(alt, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Info - weitere Informationen Handbuch Kapitel 6.1.2")
+                            Select Case MsgBox(Meldung, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Info - weitere Informationen Handbuch Kapitel 6.1.2")
                                 Case MsgBoxResult.Yes
                                 Case MsgBoxResult.No : Abgefangen = True
                             End Select
@@ -258,7 +258,7 @@ Partial Public Class Form1
                     End If
 
                     Thread.Sleep(50)
-                    lbl_Aktueller_Wert.Text = "Aktueller Wert: " & ReturnDataFilter(Senden("TRSH?", aktiverKanal, True)) & " " & col
+                    lbl_Aktueller_Wert.Text = "Aktueller Wert: " & ReturnDataFilter(Senden("TRSH?", aktiverKanal, True)) & " " & Einheit
 
                     Thread.Sleep(50)
                     tb_neuerWert.Text = ""

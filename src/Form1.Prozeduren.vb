@@ -164,34 +164,34 @@ Partial Public Class Form1
                 ' The worker is halted before the clock is queried and restarted afterwards, so
                 ' the queries are not sent while it runs.
                 Thread_stoppen()
-                Dim zeit As Integer
+                Dim zaehler As Integer
                 ' Polls every 10 ms. On the tenth poll, about 100 ms in, a worker still blocked in
                 ' sleep or wait is aborted so the time queries can go out.
                 Do Until thrdAbort = True
                     Threading.Thread.Sleep(10)
-                    zeit = zeit + 1
-                    If zeit = 10 Then If thrd.ThreadState = Threading.ThreadState.WaitSleepJoin Then thrd.Abort() : Exit Do
+                    zaehler = zaehler + 1
+                    If zaehler = 10 Then If thrd.ThreadState = Threading.ThreadState.WaitSleepJoin Then thrd.Abort() : Exit Do
                 Loop
                 GetDeviceTime()
                 Thread_starten()
             Case "isoPV 1685RTU- 4", "isoHV 1685D- 4", "iso 1685DP- 4"
                 Thread_stoppen()
-                Dim wartezeit As Integer
+                Dim zaehler As Integer
                 Do Until thrdAbort = True
                     Threading.Thread.Sleep(10)
-                    wartezeit = wartezeit + 1
-                    If wartezeit = 10 Then If thrd.ThreadState = Threading.ThreadState.WaitSleepJoin Then thrd.Abort() : Exit Do
+                    zaehler = zaehler + 1
+                    If zaehler = 10 Then If thrd.ThreadState = Threading.ThreadState.WaitSleepJoin Then thrd.Abort() : Exit Do
                 Loop
                 BMS.DatumUhrzeit()
                 GetDeviceTime()
                 Thread_starten()
             Case "iso 1685FR- 5"
                 Thread_stoppen()
-                Dim wartezyklen As Integer
+                Dim zaehler As Integer
                 Do Until thrdAbort = True
                     Threading.Thread.Sleep(10)
-                    wartezyklen = wartezyklen + 1
-                    If wartezyklen = 10 Then If thrd.ThreadState = Threading.ThreadState.WaitSleepJoin Then thrd.Abort() : Exit Do
+                    zaehler = zaehler + 1
+                    If zaehler = 10 Then If thrd.ThreadState = Threading.ThreadState.WaitSleepJoin Then thrd.Abort() : Exit Do
                 Loop
                 BMS.DatumUhrzeit()
                 GetDeviceTime()

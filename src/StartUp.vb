@@ -31,9 +31,9 @@ Public Class StartUp
     End Sub
 
     Private Sub btnEnglisch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnglisch.Click
-        Dim HaftungsAusschlussdeuts As String = "Lormeren provides this software free of charge and without warranty. By using the software, you agree to use the software on your own risk. Lormeren is not responsible for possible software errors or shortcomings and does not guarantee that the software is correctly and reliably. In addition, Lormeren is not liable for direct and indirect damages, arising from the use of the software."
+        Dim HaftungsAusschlussengl As String = "Lormeren provides this software free of charge and without warranty. By using the software, you agree to use the software on your own risk. Lormeren is not responsible for possible software errors or shortcomings and does not guarantee that the software is correctly and reliably. In addition, Lormeren is not liable for direct and indirect damages, arising from the use of the software."
 
-        TextBox1.Text = HaftungsAusschlussdeuts
+        TextBox1.Text = HaftungsAusschlussengl
         ' This caption must differ from AKZEPTIEREN, because Button1_Click treats any other
         ' caption as English.
         Button1.Text = "ACCEPT"
