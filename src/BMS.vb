@@ -80,15 +80,15 @@ Module BMS
     End Sub
 
     Public Function Version()
-        Version = CStr(Senden("IDNV?", "", False))
+        Version = Senden("IDNV?", "", False)
     End Function
 
     Public Function Name()
-        Name = CStr(Senden("IDNM?", "", False))
+        Name = Senden("IDNM?", "", False)
     End Function
 
     Public Function SWVersion()
-        SWVersion = CStr(Senden("IDNF?", "", False))
+        SWVersion = Senden("IDNF?", "", False)
     End Function
 
     Public Function Trennen()

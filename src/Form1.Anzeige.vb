@@ -232,8 +232,6 @@ Partial Public Class Form1
                             ' only with both codes "0" does the field show the no-error text.
                             If alarmKanal7 <> "0" Then
 
-                                alarmKanal7 = alarmKanal7
-
                                 tb_Messwert_Kanal7.Text = alarmKanal7
                                 tb_Messwert_Kanal7.BackColor = Color.OrangeRed
 
@@ -271,8 +269,6 @@ Partial Public Class Form1
                             End If
                         ElseIf AppSprache = Sprache.Englisch Then
                             If alarmKanal7 <> "0" Then
-
-                                alarmKanal7 = alarmKanal7
 
                                 tb_Messwert_Kanal7.Text = alarmKanal7
                                 tb_Messwert_Kanal7.BackColor = Color.OrangeRed
@@ -323,7 +319,7 @@ Partial Public Class Form1
                             ' other length is shown as received.
                             Select Case messwertKanal4.Length
                                 Case 5
-                                    tb_Messwert_Kanal6.Text = CDbl(messwertKanal4 / 1000) & " µF"
+                                    tb_Messwert_Kanal6.Text = messwertKanal4 / 1000 & " µF"
                                 Case Else
                                     tb_Messwert_Kanal6.Text = messwertKanal4 & " µF"
                             End Select
@@ -450,7 +446,7 @@ Partial Public Class Form1
                         tb_Messwert_Kanal7.Invoke(New Action(Of String)(AddressOf UpdateGUI), messwertKanal7)
                     Else
                         ' The code is replaced by its label in messwertKanal7 itself, so a
-                        ' repeated pass hits Case Else and keeps the colour already set. Unknown
+                        ' repeated pass matches no case and keeps the colour already set. Unknown
                         ' codes are shown as received, with the previous colour.
                         Select Case messwertKanal7
                             Case "0"
@@ -462,8 +458,6 @@ Partial Public Class Form1
                             Case "40"
                                 messwertKanal7 = "L1/+,L2/-"
                                 tb_Messwert_Kanal7.BackColor = Color.OrangeRed
-                            Case Else
-                                messwertKanal7 = messwertKanal7
                         End Select
 
                         If verbindungUnterbrochen = True Then

@@ -300,7 +300,7 @@ Partial Public Class Form1
 
     Private Sub btn_Log_speichern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Log_speichern.Click
         ' The default name contains today's date in the current culture's short format.
-        SaveFileDialog1.FileName = "iso1685-Set_Log_" & CStr(Date.Today)
+        SaveFileDialog1.FileName = "iso1685-Set_Log_" & Date.Today
         SaveFileDialog1.Filter = "txt(*.txt)| *.txt"
         If SaveFileDialog1.ShowDialog() = DialogResult.OK And SaveFileDialog1.FileName <> "" Then
             ' OpenMode.Output creates the file or overwrites an existing one. File number 1 is
