@@ -1,6 +1,6 @@
 Imports iso1685_Set_v2
 
-''' <summary>Jobs 8 to 12 and 14: date/time, factory settings, self-test, history, bus log, homepage logo.</summary>
+''' <summary>Date/time, factory settings, self-test, history, bus log, homepage logo.</summary>
 Public Class FunktionenTests
     Inherits Fenstertest
 

@@ -1,6 +1,6 @@
 Imports iso1685_Set_v2
 
-''' <summary>Jobs 6 and 7: channel selection and parameter writes, and the rules they rest on.</summary>
+''' <summary>Channel selection and parameter writes, and the rules they rest on.</summary>
 Public Class KanalTests
     Inherits Fenstertest
 

@@ -1,6 +1,6 @@
 Imports iso1685_Set_v2
 
-''' <summary>Jobs 4 and 5: live values and alarms (UeberwachungDoWork, UpdateGUI), and the display rules they rest on.</summary>
+''' <summary>Live values and alarms (UeberwachungDoWork, UpdateGUI), and the display rules they rest on.</summary>
 Public Class LiveWerteTests
     Inherits Fenstertest
 

@@ -1,6 +1,6 @@
 Imports iso1685_Set_v2
 
-''' <summary>Jobs 1, 2 and 15: start screen, main window, closing.</summary>
+''' <summary>Start screen, main window, closing.</summary>
 Public Class StartTests
     Inherits Fenstertest
 

@@ -1,6 +1,6 @@
 Imports iso1685_Set_v2
 
-''' <summary>Jobs 3 and 13, and the frame and reply rules of BMS that they rest on.</summary>
+''' <summary>Connect and disconnect, and the frame and reply rules of BMS that they rest on.</summary>
 Public Class VerbindungTests
     Inherits Fenstertest
 
